@@ -69,6 +69,11 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     Private WithEvents cmdMouseConvertTopic As Command
 
     ''' <summary>
+    ''' The percent for each progress index that FrmSettings stores (0%, 10%, ... 100%).
+    ''' </summary>
+    Private Shared ReadOnly progressPercent() As Integer = {0, 10, 25, 35, 50, 65, 75, 90, 100}
+
+    ''' <summary>
     ''' Builds the Task4Maps tab, groups, commands and task editor strip, then starts the event
     ''' modules. Everything is skipped when License returns False. An exception anywhere,
     ''' CheckMapParts included, is shown and leaves ConnectedFlg False. OnDisconnection will then
@@ -440,7 +445,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' <summary>
     ''' The task editor command is always enabled.
     ''' </summary>
-    Sub cmdTopicTaskEditor_UpdateState(ByRef Enabled As Boolean, ByRef pChecked As Boolean)
+    Sub cmdTopicTaskEditor_UpdateState(ByRef Enabled As Boolean, ByRef pChecked As Boolean) Handles cmdtopicTaskEditor.UpdateState
         Enabled = True
     End Sub
 
@@ -449,7 +454,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' maps whose central topic carries the Task4Maps namespace. With no map, or a map without the
     ''' namespace, enabled and checked keep the values passed in.
     ''' </summary>
-    Sub cmdRefreshMap_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean)
+    Sub cmdRefreshMap_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdRefreshMap.UpdateState
         If CType(o_MM, Application).Documents(False).Count > 0 Then
             Try
                 If o_MM.ActiveDocument IsNot Nothing Then
@@ -473,7 +478,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' <summary>
     ''' Open is always enabled, since it works with no map open.
     ''' </summary>
-    Sub cmdOpenMyTaskMaps_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean)
+    Sub cmdOpenMyTaskMaps_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdOpenMyTaskMaps.UpdateState
         Try
             pChecked = False
             pEnabled = True
@@ -486,7 +491,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' Checked mirrors the autoScheduleOnnOff setting on dashboard maps; other maps leave the state
     ''' as passed in.
     ''' </summary>
-    Sub cmdAutoSchedule_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean)
+    Sub cmdAutoSchedule_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdAutoSchedule.UpdateState
         If CType(o_MM, Application).Documents(False).Count > 0 Then
             Try
                 If o_MM.ActiveDocument IsNot Nothing Then
@@ -506,7 +511,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
         End If
     End Sub
 
-    Sub cmdNewTaskMap_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean)
+    Sub cmdNewTaskMap_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdNewTaskMap.UpdateState
         Try
             pChecked = False
             pEnabled = True
@@ -518,7 +523,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' Quick task buttons are enabled only on dashboard maps, recognised by the Task4Maps namespace
     ''' on the central topic. With no document open, the state is left as passed in.
     ''' </summary>
-    Sub cmdQuickBacklogTask_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean)
+    Sub cmdQuickBacklogTask_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdQuickBacklogTask.UpdateState
         Try
             If CType(o_MM, Application).Documents(False).Count > 0 Then
                 If CType(o_MM, Application).ActiveDocument IsNot Nothing Then
@@ -541,7 +546,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' <summary>
     ''' Same rule as cmdQuickBacklogTask_UpdateState.
     ''' </summary>
-    Sub cmdQuickSoonTask_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean)
+    Sub cmdQuickSoonTask_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdQuickSoonTask.UpdateState
         Try
             If CType(o_MM, Application).Documents(False).Count > 0 Then
                 If CType(o_MM, Application).ActiveDocument IsNot Nothing Then
@@ -564,7 +569,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' <summary>
     ''' Same rule as cmdQuickBacklogTask_UpdateState.
     ''' </summary>
-    Sub cmdQuickTodayTask_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean)
+    Sub cmdQuickTodayTask_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdQuickTodayTask.UpdateState
         Try
             If CType(o_MM, Application).Documents(False).Count > 0 Then
                 If CType(o_MM, Application).ActiveDocument IsNot Nothing Then
@@ -588,7 +593,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' <summary>
     ''' Same rule as cmdQuickBacklogTask_UpdateState.
     ''' </summary>
-    Sub cmdQuickTomorrowTask_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean)
+    Sub cmdQuickTomorrowTask_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdQuickTomorrowTask.UpdateState
         Try
             If CType(o_MM, Application).Documents(False).Count > 0 Then
                 If CType(o_MM, Application).ActiveDocument IsNot Nothing Then
@@ -612,7 +617,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' <summary>
     ''' Checked while an update is flagged as available, which highlights the About button.
     ''' </summary>
-    Sub cmdTask4MapsUpdate_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean)
+    Sub cmdTask4MapsUpdate_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdTask4MapsUdpdate.UpdateState
         Try
             If My.Settings.settUpdateAvailable = True Then
                 pChecked = True
@@ -624,7 +629,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
             MsgBox(ex.ToString())
         End Try
     End Sub
-    Sub updateCmd3_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean)
+    Sub updateCmd3_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles updateCmd3.UpdateState
         Try
             pChecked = False
             pEnabled = True
@@ -637,7 +642,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' <summary>
     ''' Fit Map is enabled for any open map, dashboard or not.
     ''' </summary>
-    Sub cmdFitMap_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean)
+    Sub cmdFitMap_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdFitMap.UpdateState
         Try
             If CType(o_MM, Application).Documents(False).Count > 0 Then
                 pChecked = False
@@ -656,7 +661,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' match of FullName against the start document option. With no active document, the state is
     ''' left as passed in.
     ''' </summary>
-    Sub cmdMakeMapDefault_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean)
+    Sub cmdMakeMapDefault_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdMakeMapDefault.UpdateState
         Dim o_Map As Document
         o_Map = o_MM.ActiveDocument
         If o_Map Is Nothing Then
@@ -682,7 +687,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' Sorting works on a category, so it is enabled only for a non-central topic that carries the
     ''' namespace. With no selected topic, the state is left as passed in.
     ''' </summary>
-    Sub cmdFilterDueDate_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean)
+    Sub cmdFilterDueDate_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdFilterDueDate.UpdateState
         If CType(o_MM, Application).Documents(False).Count > 0 Then
             Dim o_primeTopic As Topic
             o_primeTopic = CType(o_MM, Application).ActiveDocument.Selection.PrimaryTopic
@@ -705,7 +710,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' <summary>
     ''' Same rule as cmdFilterDueDate_UpdateState.
     ''' </summary>
-    Sub cmdFilterPriority_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean)
+    Sub cmdFilterPriority_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdFilterPriority.UpdateState
         If CType(o_MM, Application).Documents(False).Count > 0 Then
             Dim o_primeTopic As Topic
             o_primeTopic = CType(o_MM, Application).ActiveDocument.Selection.PrimaryTopic
@@ -730,7 +735,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' Enabled only when the central topic of the active map carries the Task4Maps namespace. With
     ''' no document open, the state is left as passed in.
     ''' </summary>
-    Sub cmdFocusFuture_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean)
+    Sub cmdFocusFuture_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdFocusFuture.UpdateState
         If CType(o_MM, Application).Documents(False).Count > 0 Then
             If CType(o_MM, Application).ActiveDocument.CentralTopic.HasAttributesNamespace("http://www.brimevia.co.uk/Task4Maps") = True Then
                 pEnabled = True
@@ -745,7 +750,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' <summary>
     ''' Same rule as cmdFocusFuture_UpdateState.
     ''' </summary>
-    Sub cmdFocusPast_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean)
+    Sub cmdFocusPast_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdFocusPast.UpdateState
         If CType(o_MM, Application).Documents(False).Count > 0 Then
             If CType(o_MM, Application).ActiveDocument.CentralTopic.HasAttributesNamespace("http://www.brimevia.co.uk/Task4Maps") = True Then
                 pEnabled = True
@@ -760,7 +765,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' <summary>
     ''' Same rule as cmdFocusFuture_UpdateState.
     ''' </summary>
-    Sub cmdFocusPresent_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean)
+    Sub cmdFocusPresent_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdFocusPresent.UpdateState
         If CType(o_MM, Application).Documents(False).Count > 0 Then
             If CType(o_MM, Application).ActiveDocument.CentralTopic.HasAttributesNamespace("http://www.brimevia.co.uk/Task4Maps") = True Then
                 pEnabled = True
@@ -775,7 +780,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' <summary>
     ''' Same rule as cmdFocusFuture_UpdateState.
     ''' </summary>
-    Sub cmdShowAll_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean)
+    Sub cmdShowAll_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdShowAll.UpdateState
         If CType(o_MM, Application).Documents(False).Count > 0 Then
             If CType(o_MM, Application).ActiveDocument.CentralTopic.HasAttributesNamespace("http://www.brimevia.co.uk/Task4Maps") = True Then
                 pEnabled = True
@@ -787,7 +792,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
         End If
     End Sub
 
-    Sub updateCmd1_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean)
+    Sub updateCmd1_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles updateCmd1.UpdateState
         Try
             pChecked = False
             pEnabled = True
@@ -799,7 +804,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' When an update is flagged, the entry is checked and shows the download caption. When none is
     ''' flagged, it is hidden from the ribbon.
     ''' </summary>
-    Sub updateCmd2_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean)
+    Sub updateCmd2_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles updateCmd2.UpdateState
         If My.Settings.settUpdateAvailable = True Then
             updateCmd2.Caption = "Update available - click to download"
             pChecked = True
@@ -808,7 +813,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
         End If
         pEnabled = True
     End Sub
-    Sub updateCmd4_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean)
+    Sub updateCmd4_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles updateCmd4.UpdateState
         Try
             pChecked = False
             pEnabled = True
@@ -822,7 +827,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' already carries the task editor strip, and "Convert Topic" when it has task data but no
     ''' strip. The strip is tested first, so a tagged topic always offers Clean.
     ''' </summary>
-    Sub cmdMouseConvertTopic_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean)
+    Sub cmdMouseConvertTopic_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdMouseConvertTopic.UpdateState
         If CType(o_MM, Application).Documents(False).Count > 0 Then
             Dim o_Map As Document
             Dim o_primeTopic As Topic
@@ -856,7 +861,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
         End If
     End Sub
 
-    Sub cmdOpenLessonsMap_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean)
+    Sub cmdOpenLessonsMap_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdOpenLessonsMap.UpdateState
         Try
             pChecked = False
             pEnabled = True
@@ -869,7 +874,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' enabled, which matches the click treating it as not waiting. On a map whose central topic
     ''' lacks the Task4Maps namespace, enabled and checked keep the values passed in.
     ''' </summary>
-    Sub cmdQuickParkTask_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean)
+    Sub cmdQuickParkTask_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdQuickParkTask.UpdateState
         If CType(o_MM, Application).Documents(False).Count > 0 Then
             Dim o_Map As Document
             o_Map = CType(o_MM, Application).ActiveDocument
@@ -901,7 +906,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
             cmdQuickParkTask.Caption = "Waiting"
         End If
     End Sub
-    Sub cmdQuickLessonTask_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean)
+    Sub cmdQuickLessonTask_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdQuickLessonTask.UpdateState
         If CType(o_MM, Application).Documents(False).Count > 0 Then
             Dim o_map As Document
             o_map = CType(o_MM, Application).ActiveDocument
@@ -923,7 +928,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' visible. Unlike the Future, Present and Past buttons, checked here means the waiting
     ''' category has at least one subtopic, not that it is visible.
     ''' </summary>
-    Sub cmdShowParked_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean)
+    Sub cmdShowParked_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdShowParked.UpdateState
         If CType(o_MM, Application).Documents(False).Count > 0 Then
             Dim o_Map As Document
             Dim o_Topic As Topic
@@ -967,7 +972,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' take. Only the first topic with Topic_Id "_future" is read. Without one, the state is left
     ''' as passed in.
     ''' </summary>
-    Sub cmdShowFuture_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean)
+    Sub cmdShowFuture_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdShowFuture.UpdateState
         If CType(o_MM, Application).Documents(False).Count > 0 Then
             Dim o_Map As Document
             Dim o_Topic As Topic
@@ -996,7 +1001,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' <summary>
     ''' Same rule as cmdShowFuture_UpdateState, for the topic whose Topic_Id is "_present".
     ''' </summary>
-    Sub cmdShowPresent_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean)
+    Sub cmdShowPresent_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdShowPresent.UpdateState
         If CType(o_MM, Application).Documents(False).Count > 0 Then
             Dim o_Map As Document
             Dim o_Topic As Topic
@@ -1025,7 +1030,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' <summary>
     ''' Same rule as cmdShowFuture_UpdateState, for the topic whose Topic_Id is "_past".
     ''' </summary>
-    Sub cmdShowPast_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean)
+    Sub cmdShowPast_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdShowPast.UpdateState
         If CType(o_MM, Application).Documents(False).Count > 0 Then
             Dim o_Map As Document
             Dim o_Topic As Topic
@@ -1058,7 +1063,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' Opens the task editor at the mouse position, prefilled from the selected topic's task. Every
     ''' field is written back and the map saved only when the dialog returns OK.
     ''' </summary>
-    Sub cmdTopicTaskEditor_Click()
+    Sub cmdTopicTaskEditor_Click() Handles cmdtopicTaskEditor.Click
         Dim o_Map As Document
         Dim o_primeTopic As Topic
         Dim o_Form As frmTopicTaskEditor
@@ -1228,7 +1233,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' Manual update. The steps run in the order done status, main topic category, then category
     ''' metrics, the same order used when Auto Update is switched on.
     ''' </summary>
-    Sub cmdRefreshMap_Click()
+    Sub cmdRefreshMap_Click() Handles cmdRefreshMap.Click
         Try
             updateTaskDoneStatus()
             updateMainTopicCategory()
@@ -1242,7 +1247,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' Maps are matched by exact, case-sensitive FullName. A map that is already open is activated
     ''' instead of being opened a second time. Cancelling the dialog does nothing.
     ''' </summary>
-    Sub cmdOpenMyTaskMaps_Click()
+    Sub cmdOpenMyTaskMaps_Click() Handles cmdOpenMyTaskMaps.Click
         Dim openFileDialog1 As OpenFileDialog
         openFileDialog1 = New OpenFileDialog
         Dim o_selFile As String = ""
@@ -1282,7 +1287,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' open map is brought up to date at once. Turning it off only stores the setting. Keep the
     ''' three calls in step with cmdRefreshMap_Click.
     ''' </summary>
-    Sub cmdAutoSchedule_Click()
+    Sub cmdAutoSchedule_Click() Handles cmdAutoSchedule.Click
         Try
             If My.Settings.autoScheduleOnnOff = True Then
                 My.Settings.autoScheduleOnnOff = False
@@ -1301,7 +1306,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
         End Try
     End Sub
 
-    Sub cmdNewTaskMap_Click()
+    Sub cmdNewTaskMap_Click() Handles cmdNewTaskMap.Click
         mCreateNewDashbboard.DisplayCreateNewDashboardForm()
     End Sub
 
@@ -1310,7 +1315,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' from My.Settings, and saves the map after each one. The loop does not stop after a match, so
     ''' a map with two such topics gets two tasks.
     ''' </summary>
-    Sub cmdQuickBacklogTask_Click()
+    Sub cmdQuickBacklogTask_Click() Handles cmdQuickBacklogTask.Click
         Dim o_tskMap As Document
         Dim o_tskTopic As Topic
         Dim o_tskSubTopic As Topic
@@ -1328,7 +1333,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
                     ' Moves the new task to index 1 of AllSubTopics, so it becomes the first child
                     ' of the category.
                     o_tskSubTopic.AllSubTopics.Insert(o_tskTopic, 1)
-                    o_tskTopic.Task.Complete = My.Settings.settBACProgress
+                    o_tskTopic.Task.Complete = progressPercent(My.Settings.settBACProgress)
                     o_tskTopic.Task.StartDate = Nothing
                     ' The due date counts from today's date. A settBACDDateAdd of 3 on a Monday
                     ' gives a Thursday due date, 0 gives today, and a negative value gives a past
@@ -1417,7 +1422,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' Same steps as cmdQuickBacklogTask_Click, with the settSOO defaults and the topic whose
     ''' Topic_Id is "_soon".
     ''' </summary>
-    Sub cmdQuickSoonTask_Click()
+    Sub cmdQuickSoonTask_Click() Handles cmdQuickSoonTask.Click
         Dim o_tskMap As Document
         Dim o_tskTopic As Topic
         Dim o_tskSubTopic As Topic
@@ -1431,7 +1436,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
                 Try
                     o_tskTopic = o_tskSubTopic.AddSubTopic(My.Settings.settSOOText)
                     o_tskSubTopic.AllSubTopics.Insert(o_tskTopic, 1)
-                    o_tskTopic.Task.Complete = My.Settings.settSOOProgress
+                    o_tskTopic.Task.Complete = progressPercent(My.Settings.settSOOProgress)
                     o_tskTopic.Task.StartDate = Nothing
                     o_tskTopic.Task.DueDate = Date.Today.AddDays(My.Settings.settSOODDateAdd)
 
@@ -1506,7 +1511,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' Same steps as cmdQuickBacklogTask_Click, with the settTOD defaults and the topic whose
     ''' Topic_Id is "_today".
     ''' </summary>
-    Sub cmdQuickTodayTask_Click()
+    Sub cmdQuickTodayTask_Click() Handles cmdQuickTodayTask.Click
         Dim o_tskMap As Document
         Dim o_tskTopic As Topic
         Dim o_tskSubTopic As Topic
@@ -1520,7 +1525,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
                 Try
                     o_tskTopic = o_tskSubTopic.AddSubTopic(My.Settings.settTODText)
                     o_tskSubTopic.AllSubTopics.Insert(o_tskTopic, 1)
-                    o_tskTopic.Task.Complete = My.Settings.settTODProgress
+                    o_tskTopic.Task.Complete = progressPercent(My.Settings.settTODProgress)
                     o_tskTopic.Task.DueDate = Date.Today.AddDays(My.Settings.settTODDDateAdd)
                     o_tskTopic.Task.StartDate = Nothing
 
@@ -1593,7 +1598,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' Same steps as cmdQuickBacklogTask_Click, with the settTOM defaults and the topic whose
     ''' Topic_Id is "_tomorrow".
     ''' </summary>
-    Sub cmdQuickTomorrowTask_Click()
+    Sub cmdQuickTomorrowTask_Click() Handles cmdQuickTomorrowTask.Click
         Dim o_tskMap As Document
         Dim o_tskTopic As Topic
         Dim o_tskSubTopic As Topic
@@ -1607,7 +1612,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
                 Try
                     o_tskTopic = o_tskSubTopic.AddSubTopic(My.Settings.settTOMText)
                     o_tskSubTopic.AllSubTopics.Insert(o_tskTopic, 1)
-                    o_tskTopic.Task.Complete = My.Settings.settTOMProgress
+                    o_tskTopic.Task.Complete = progressPercent(My.Settings.settTOMProgress)
                     o_tskTopic.Task.StartDate = Nothing
                     o_tskTopic.Task.DueDate = Date.Today.AddDays(My.Settings.settTOMDDateAdd)
 
@@ -1677,7 +1682,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
         Next
     End Sub
 
-    Sub cmdTask4MapsUpdate_Click()
+    Sub cmdTask4MapsUpdate_Click() Handles cmdTask4MapsUdpdate.Click
         Try
             p_ModalSplash(True, False)
         Catch ex As Exception
@@ -1685,7 +1690,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
         End Try
     End Sub
 
-    Sub cmdTask4MapsLicence_Click()
+    Sub cmdTask4MapsLicence_Click() Handles updateCmd2.Click
         Try
             Process.Start(My.Resources.Download_URL)
         Catch ex As Exception
@@ -1693,7 +1698,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
         End Try
     End Sub
 
-    Sub cmdTask4MapsWeb_Click()
+    Sub cmdTask4MapsWeb_Click() Handles updateCmd1.Click
         Try
             Process.Start("http://www.brimevia.co.uk")
         Catch ex As Exception
@@ -1704,7 +1709,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' <summary>
     ''' Opens the settings dialog and disposes it whatever the result.
     ''' </summary>
-    Sub cmdDownloadUpdate_Click()
+    Sub cmdDownloadUpdate_Click() Handles updateCmd3.Click
         Try
             Dim settingsForm As New Dialogs.FrmSettings
             If settingsForm.ShowDialog() = DialogResult.OK Then
@@ -1719,7 +1724,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' <summary>
     ''' Opens the user guide map from pathUserGuide. A missing file ends in the message box.
     ''' </summary>
-    Sub cmdTask4MapsUserGuide_Click()
+    Sub cmdTask4MapsUserGuide_Click() Handles updateCmd4.Click
         Try
 
             CType(o_MM, Application).Documents(False).Open(task4mapsVariables.pathUserGuide & "Task4Maps User Guide.mmap", "", True)
@@ -1728,7 +1733,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
         End Try
     End Sub
 
-    Sub cmdFitMap_Click()
+    Sub cmdFitMap_Click() Handles cmdFitMap.Click
         Dim o_Map As Document = o_MM.ActiveDocument
         Try
             If o_Map IsNot Nothing Then
@@ -1741,7 +1746,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
         End Try
     End Sub
 
-    Sub cmdMakeMapDefault_Click()
+    Sub cmdMakeMapDefault_Click() Handles cmdMakeMapDefault.Click
         Dim o_Map As Document
 
         If CType(o_MM, Application).Documents(False).Count > 0 Then
@@ -1771,7 +1776,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
         End If
     End Sub
 
-    Sub cmdFilterDueDate_Click()
+    Sub cmdFilterDueDate_Click() Handles cmdFilterDueDate.Click
         ' Only topics carrying the namespace are sorted; with no selected topic nothing happens.
         Dim o_Topic As Topic = o_MM.ActiveDocument.Selection.PrimaryTopic
         If o_Topic Is Nothing Then
@@ -1782,7 +1787,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
         End If
     End Sub
 
-    Sub cmdFilterPriority_Click()
+    Sub cmdFilterPriority_Click() Handles cmdFilterPriority.Click
         Dim o_Topic As Topic = o_MM.ActiveDocument.Selection.PrimaryTopic
         If o_Topic Is Nothing Then
         Else
@@ -1797,7 +1802,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' filtered to the selection, and the category is selected again so it is still the selection
     ''' when the command ends. cmdShowAll_Click undoes it.
     ''' </summary>
-    Sub cmdFocusFuture_Click()
+    Sub cmdFocusFuture_Click() Handles cmdFocusFuture.Click
         Dim o_Map As Document
         Dim o_Topic As Topic
 
@@ -1818,7 +1823,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' <summary>
     ''' Same steps as cmdFocusFuture_Click, for the topic whose Topic_Id is "_past".
     ''' </summary>
-    Sub cmdFocusPast_Click()
+    Sub cmdFocusPast_Click() Handles cmdFocusPast.Click
         Dim o_Map As Document
         Dim o_Topic As Topic
 
@@ -1836,7 +1841,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' <summary>
     ''' Same steps as cmdFocusFuture_Click, for the topic whose Topic_Id is "_present".
     ''' </summary>
-    Sub cmdFocusPresent_Click()
+    Sub cmdFocusPresent_Click() Handles cmdFocusPresent.Click
         Dim o_Map As Document
         Dim o_Topic As Topic
 
@@ -1855,7 +1860,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' Reveals every filtered topic of the map, so this also brings back categories hidden with the
     ''' Show/Hide buttons. It then fits the map to the window.
     ''' </summary>
-    Sub cmdShowAll_Click()
+    Sub cmdShowAll_Click() Handles cmdShowAll.Click
         Dim o_Map As Document
         o_Map = o_MM.ActiveDocument
         o_Map.Filter.RevealFilteredTopics()
@@ -1868,7 +1873,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' task fields get defaults, the strip is added and the map is saved. A selection that is not a
     ''' topic does nothing.
     ''' </summary>
-    Sub cmdMouseConvertTopic_Click()
+    Sub cmdMouseConvertTopic_Click() Handles cmdMouseConvertTopic.Click
         Dim o_Map As Document
         Dim o_primeTopic As Topic
 
@@ -1940,7 +1945,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' The lessons dashboard has a fixed path under the user's roaming application data folder. If
     ''' the file is missing, only a message is shown.
     ''' </summary>
-    Sub OpenLessonsMap()
+    Sub OpenLessonsMap() Handles cmdOpenLessonsMap.Click
         Dim s_filePath As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\BrimeVia\Task4Maps\" & "T4M LLD.mmap"
         If System.IO.File.Exists(s_filePath) = True Then
             Dim o_Map As Document = CType(o_MM, Application).Documents(False).Open(s_filePath, "", True)
@@ -1954,7 +1959,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' The topic is read before the dialog opens, so the lesson is built from the topic selected
     ''' when the command started. Cancel creates nothing.
     ''' </summary>
-    Sub CreateNewLesson()
+    Sub CreateNewLesson() Handles cmdQuickLessonTask.Click
         Dim o_newLesson As Dialogs.FrmNewLesson
         Dim o_primeTopic As Mindjet.MindManager.Interop.Topic
         Dim s_lessonCat As String
@@ -1982,7 +1987,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' including a missing or empty one, becomes "1". A topic never marked before is set to waiting
     ''' on the first click.
     ''' </summary>
-    Sub cmdQuickParkTask_Click()
+    Sub cmdQuickParkTask_Click() Handles cmdQuickParkTask.Click
         Dim o_Map As Document
         Dim o_primeTopic As Topic
 
@@ -2006,7 +2011,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' same id is left alone. cmdShowParked_UpdateState reads the same first topic, so caption and
     ''' state follow this change.
     ''' </summary>
-    Sub cmdShowParked_Click()
+    Sub cmdShowParked_Click() Handles cmdShowParked.Click
         Dim o_Map As Document
         Dim o_primeTopic As Topic
 
@@ -2029,7 +2034,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' <summary>
     ''' Same toggle as cmdShowParked_Click, for the topic whose Topic_Id is "_future".
     ''' </summary>
-    Sub cmdShowFuture_Click()
+    Sub cmdShowFuture_Click() Handles cmdShowFuture.Click
         Dim o_Map As Document
         Dim o_primeTopic As Topic
 
@@ -2051,7 +2056,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' <summary>
     ''' Same toggle as cmdShowParked_Click, for the topic whose Topic_Id is "_present".
     ''' </summary>
-    Sub cmdShowPresent_Click()
+    Sub cmdShowPresent_Click() Handles cmdShowPresent.Click
         Dim o_Map As Document
         Dim o_primeTopic As Topic
 
@@ -2073,7 +2078,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' <summary>
     ''' Same toggle as cmdShowParked_Click, for the topic whose Topic_Id is "_past".
     ''' </summary>
-    Sub cmdShowPast_Click()
+    Sub cmdShowPast_Click() Handles cmdShowPast.Click
         Dim o_Map As Document
         Dim o_primeTopic As Topic
 

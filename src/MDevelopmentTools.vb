@@ -8,7 +8,7 @@ Module mDevelopmentTools
         Dim m_Topic As Mindjet.MindManager.Interop.Topic = Connect.o_MM.ActiveDocument.Selection.PrimaryTopic
         Dim m_ViewAttributes As New frmEditCustomAttributes
 
-        m_ViewAttributes.TextBox1.Text = m_Topic("http://www.norritro-limited.co.uk/Task4Maps").GetAttributeValue("Topic_Id")
+        m_ViewAttributes.TextBox1.Text = m_Topic(mTaskActions.myTasksURI).GetAttributeValue("Topic_Id")
 
         m_ViewAttributes.Show()
     End Sub

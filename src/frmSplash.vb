@@ -65,7 +65,7 @@ Public Class FrmSplash
     p_Close()
   End Sub
 
-  Private Sub picSplashTitle_Click(ByVal sender As Object, ByVal e As EventArgs)
+  Private Sub picSplashTitle_Click(ByVal sender As Object, ByVal e As EventArgs) Handles PictureBox1.Click
     p_Close()
   End Sub
 

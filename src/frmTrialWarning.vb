@@ -38,7 +38,7 @@ Class frmTrialWarning
         End If
     End Sub
 
-    Public Function ValidateKey(ByVal key As String) As Boolean
+    Public Shared Function ValidateKey(ByVal key As String) As Boolean
         ' Pattern key: "^" is any letter, "#" any digit, "%" a digit that also counts toward the
         ' checksum, "?" any character but a space. Every other character must match literally,
         ' ignoring case.

@@ -21,7 +21,7 @@ Module mEventDocumentOpened
             If Not o_Document Is Nothing Then
                 ' Only maps whose central topic carries the add-in attribute namespace count as
                 ' dashboards. Other maps are neither changed nor saved.
-                Dim doesNamespaceExist As Boolean = o_Document.CentralTopic.HasAttributesNamespace("http://www.norritro-limited.co.uk/Task4Maps")
+                Dim doesNamespaceExist As Boolean = o_Document.CentralTopic.HasAttributesNamespace(mTaskActions.myTasksURI)
                 If doesNamespaceExist = True Then 'Dashboard
 
                     mTaskActions.updateTaskDoneStatus()

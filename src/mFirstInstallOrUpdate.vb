@@ -4,10 +4,10 @@ Module MFirstInstallOrUpdate
 
     Public Sub CheckInstallDate()
 
-        Dim t4mFirstInstall As String = My.Settings.settT4MFirstInstall
-        ' An empty first-install setting marks the first run, so the install date, update date and
-        ' version are recorded together.
-        If t4mFirstInstall.Length < 1 Then
+        Dim t4mFirstInstall As Date = My.Settings.settT4MFirstInstall
+        ' An unset first-install date (the minimum date) marks the first run, so the install date,
+        ' update date and version are recorded together.
+        If t4mFirstInstall = Date.MinValue Then
             My.Settings.settT4MFirstInstall = DateTime.UtcNow
             My.Settings.settT4MLastUpdateDate = DateTime.UtcNow
             My.Settings.settT4MVersion = Version().ToString

@@ -9,7 +9,7 @@ Module mTaskActions
     ''' <summary>
     ''' Namespace of the Topic_Id and a_Parked attributes that mark branch topics and parked tasks.
     ''' </summary>
-    Public Const myTasksURI As String = "http://www.taskmaker.example/Task4Maps"
+    Public Const myTasksURI As String = "http://www.brimevia.co.uk/Task4Maps"
 
     Public Sub updateTaskDoneStatus()
         'Topics with a task editor whose task is done are moved under the _done topic

@@ -23,7 +23,7 @@ Public Module mTopicSort
             mmTopic = DirectCast(MMtopicenum.Current, Mindjet.MindManager.Interop.Topic)
             ' Every topic in the map is read, and topics without a matching ID fall through the
             ' Select.
-            Dim topicID As String = mmTopic("http://www.norritro-limited.co.uk/Task4Maps").GetAttributeValue("Topic_Id")
+            Dim topicID As String = mmTopic(mTaskActions.myTasksURI).GetAttributeValue("Topic_Id")
             Select Case topicID
                 Case "_backlog"
                     backlogTopic = mmTopic

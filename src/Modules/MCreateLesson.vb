@@ -15,7 +15,7 @@ Module MCreateLesson
         Dim i_Topics As Mindjet.MindManager.Interop.Topics
         Dim i_Doc As Mindjet.MindManager.Interop.Document
 
-        Dim t4mLesson As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Norritro Limited\Task4Maps\" & "T4M LLD.mmap"
+        Dim t4mLesson As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\BrimeVia\Task4Maps\" & "T4M LLD.mmap"
         If System.IO.File.Exists(t4mLesson) = True Then
             i_Doc = Connect.o_MM.Documents.Open(t4mLesson, , False)
         Else

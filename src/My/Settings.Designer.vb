@@ -329,7 +329,7 @@ Namespace My
         
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("1")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("0")>  _
         Public Property settTODDDateAdd() As Integer
             Get
                 Return CType(Me("settTODDDateAdd"),Integer)
@@ -425,7 +425,7 @@ Namespace My
         
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("0")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("1")>  _
         Public Property settTOMDDateAdd() As Integer
             Get
                 Return CType(Me("settTOMDDateAdd"),Integer)
@@ -600,6 +600,18 @@ Namespace My
             End Get
             Set
                 Me("settSOODueDatePrximity") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("True")>  _
+        Public Property ShowSplash() As Boolean
+            Get
+                Return CType(Me("ShowSplash"),Boolean)
+            End Get
+            Set
+                Me("ShowSplash") = value
             End Set
         End Property
     End Class
