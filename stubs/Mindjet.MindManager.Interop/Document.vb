@@ -39,7 +39,11 @@ Public Class Document
         m_App.ActiveDocument = Me
     End Sub
 
+    ''' <summary>The last zoom asked for; the stand-in draws nothing.</summary>
+    Public Property LastZoom As MmZoomOption
+
     Public Sub Zoom(ByVal zoomOption As MmZoomOption)
+        LastZoom = zoomOption
     End Sub
 
     ''' <summary>Selects fallback when the selected topic is no longer in the map.</summary>
