@@ -323,7 +323,7 @@ Public Class JobTests
         Dim host As New AddinHost()
         host.Click("updateCmd1")
         host.Click("updateCmd2")
-        Assert.Equal(2, AddinHost.Messages.Count(Function(m) m.Contains("Cannot find the specified file")))
+        Assert.Equal(2, AddinHost.Messages.Where(Function(m) m.Contains("Cannot find the specified file")).Count())
     End Sub
 
     <Fact>
