@@ -4,6 +4,14 @@
 Public Class ClsOptions
     Public ReadOnly License As New ClsLicense
 
+    Public Sub New()
+        ' Mono's settings provider saves a setting that was never read as empty, so each setting is
+        ' read once before anything saves them.
+        For Each oProperty As Configuration.SettingsProperty In My.Settings.Properties
+            Dim oValue As Object = My.Settings(oProperty.Name)
+        Next
+    End Sub
+
     ''' <summary>
     ''' The user's choice from the splash, kept in My.Settings.
     ''' </summary>

@@ -125,17 +125,20 @@ Public Class RuleTests
     End Sub
 
     <Fact>
-    Public Sub Splash_ShowsAtStartOnlyWhileForcedOrChosen()
+    Public Sub Splash_IsForcedOnTrialAndClosesOnAClick()
         Dim host As New AddinHost()
         Task4Maps.MGlobal.OOptions.ShowSplash = False
-        Dim shown As Boolean = False
+        Dim closedByPicture As Boolean = False
         host.OnDialog(Of Task4Maps.FrmSplash)(Sub(f)
-                                                 shown = True
+                                                 Dim closing As FormClosingEventHandler = Sub() closedByPicture = True
+                                                 AddHandler f.FormClosing, closing
+                                                 GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.PictureBox1, {EventArgs.Empty})
+                                                 RemoveHandler f.FormClosing, closing
                                                  f.Close()
                                              End Sub)
         Task4Maps.MGlobal.p_ModalSplash(False, False)
-        ' On trial the splash is forced whatever the choice.
-        Assert.True(shown)
+        ' On trial the splash is forced whatever the choice; a click on its picture closes it.
+        Assert.True(closedByPicture)
         Assert.True(Task4Maps.MGlobal.OOptions.ForceSplash)
         Assert.False(Task4Maps.My.Settings.ShowSplash)
     End Sub
