@@ -5,10 +5,10 @@ Public Class ClsOptions
     Public ReadOnly License As New ClsLicense
 
     Public Sub New()
-        ' Mono's settings provider saves a setting that was never read as empty, so each setting is
-        ' read once before anything saves them.
+        ' Mono's settings provider saves a setting that still holds its default as empty, so each
+        ' setting is assigned its own value once, and a save then writes the real value.
         For Each oProperty As Configuration.SettingsProperty In My.Settings.Properties
-            Dim oValue As Object = My.Settings(oProperty.Name)
+            My.Settings(oProperty.Name) = My.Settings(oProperty.Name)
         Next
     End Sub
 

@@ -204,6 +204,14 @@ Public Class RuleTests
     End Sub
 
     <Fact>
+    Public Sub Settings_KeepTheirDefaultsThroughASaveAndReload()
+        Dim host As New AddinHost()
+        Task4Maps.My.Settings.Save()
+        Task4Maps.My.Settings.Reload()
+        Assert.Equal("New T4M Task", Task4Maps.My.Settings.settTODText)
+    End Sub
+
+    <Fact>
     Public Sub Settings_KeepsSoonsDueDateBelowItsProximityAndStoresEachType()
         Dim host As New AddinHost()
         Dim seen As New List(Of Object)
