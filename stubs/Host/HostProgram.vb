@@ -103,13 +103,14 @@ Module HostProgram
         Return s.Replace(vbCrLf, " ").Replace(vbLf, " ").Replace(vbCr, " ")
     End Function
 
-    ''' <summary>The active map as an indented tree, then every ribbon tab, group and command.</summary>
+    ''' <summary>The active map (its last zoom, if any) as an indented tree, then every ribbon tab, group and command.</summary>
     Private Sub Show()
         Dim doc As MM.Document = app.ActiveDocument
         If doc Is Nothing Then
             Console.WriteLine("map: none")
         Else
             Console.WriteLine("map: " & doc.FullName)
+            If doc.LastZoom <> 0 Then Console.WriteLine("zoom: " & doc.LastZoom.ToString())
             Dim selected As MM.Topic = doc.Selection.PrimaryTopic
             ShowTopic(XElement.Parse(doc.CentralTopic.Xml), 1, If(selected Is Nothing, "", selected.Guid))
         End If

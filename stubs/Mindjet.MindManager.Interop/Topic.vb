@@ -306,12 +306,31 @@ Public Class Attributes
     End Function
 End Class
 
-''' <summary>Dates equal to Date.MinValue (what Nothing gives) mean no date.</summary>
+''' <summary>A date crosses the host as an OLE date: a task without one reads OLE date 0 (30 December
+''' 1899), and setting Nothing (Date.MinValue, OLE date 0 too) or that date clears it.</summary>
 Public Class Task
+    Private Shared ReadOnly NoDate As Date = Date.FromOADate(0)
     Private m_Minutes As Double
+    Private m_DueDate As Date = NoDate
+    Private m_StartDate As Date = NoDate
 
     Public Property DueDate As Date
+        Get
+            Return m_DueDate
+        End Get
+        Set(ByVal value As Date)
+            m_DueDate = If(value = Date.MinValue, NoDate, value)
+        End Set
+    End Property
+
     Public Property StartDate As Date
+        Get
+            Return m_StartDate
+        End Get
+        Set(ByVal value As Date)
+            m_StartDate = If(value = Date.MinValue, NoDate, value)
+        End Set
+    End Property
     Public Property Complete As Integer
     Public Property Priority As MmTaskPriority
     Public Property DurationUnit As MmDurationUnit = MmDurationUnit.mmDurationUnitHour
@@ -320,13 +339,13 @@ Public Class Task
 
     Public ReadOnly Property HasDueDate As Boolean
         Get
-            Return DueDate <> Date.MinValue
+            Return DueDate <> NoDate
         End Get
     End Property
 
     Public ReadOnly Property HasStartDate As Boolean
         Get
-            Return StartDate <> Date.MinValue
+            Return StartDate <> NoDate
         End Get
     End Property
 

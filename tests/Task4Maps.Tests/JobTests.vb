@@ -173,9 +173,9 @@ Public Class JobTests
     Public Sub TaskEditor_WritesTheEditedFieldsBackOnOK()
         Dim host As New AddinHost()
         host.OpenDashboard()
-        Dim topic As MM.Topic = host.Category("_backlog").AddSubTopic("Report")
+        host.Click("cmdQuickTodayTask")
+        Dim topic As MM.Topic = host.Category("_today").SubTopics.Cast(Of MM.Topic).Single()
         topic.SelectOnly()
-        host.Click("cmdMouseConvertTopic")
         host.OnDialog(Of Task4Maps.frmTopicTaskEditor)(Sub(f)
                                                           f.dtpTE.Value = Date.Today.AddDays(3)
                                                           f.cbxPriorityTE.Text = "2"
