@@ -834,8 +834,8 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
 
             o_Map = CType(o_MM, Application).ActiveDocument
 
-            ' Any selection that is not a topic disables the command.
-            If o_Map.Selection.PrimaryObject.Type = MmDocumentObjectType.mmDocumentObjectTypeTopic Then
+            ' An empty selection, or any selection that is not a topic, disables the command.
+            If o_Map.Selection.PrimaryObject IsNot Nothing AndAlso o_Map.Selection.PrimaryObject.Type = MmDocumentObjectType.mmDocumentObjectTypeTopic Then
                 o_primeTopic = o_Map.Selection.PrimaryTopic
 
                 If o_primeTopic.ContainsControlStripType("cs_topicTaskEditor") Then
@@ -871,8 +871,9 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     End Sub
     ''' <summary>
     ''' Checked only while a_Parked is "1". A topic without the attribute shows unchecked and
-    ''' enabled, which matches the click treating it as not waiting. On a map whose central topic
-    ''' lacks the Task4Maps namespace, enabled and checked keep the values passed in.
+    ''' enabled, which matches the click treating it as not waiting. With no topic selected it is
+    ''' unchecked and disabled. On a map whose central topic lacks the Task4Maps namespace, enabled
+    ''' and checked keep the values passed in.
     ''' </summary>
     Sub cmdQuickParkTask_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdQuickParkTask.UpdateState
         If CType(o_MM, Application).Documents(False).Count > 0 Then
@@ -881,7 +882,10 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
             If o_Map.CentralTopic.HasAttributesNamespace("http://www.brimevia.co.uk/Task4Maps") = True Then
                 Dim o_primeTopic As Topic
                 o_primeTopic = o_Map.Selection.PrimaryTopic
-                If o_primeTopic.Attributes("http://www.brimevia.co.uk/Task4Maps").HasAttribute("a_Parked") Then
+                If o_primeTopic Is Nothing Then
+                    pChecked = False
+                    pEnabled = False
+                ElseIf o_primeTopic.Attributes("http://www.brimevia.co.uk/Task4Maps").HasAttribute("a_Parked") Then
                     If o_primeTopic.Attributes("http://www.brimevia.co.uk/Task4Maps").GetAttributeValue("a_Parked") = "1" Then
                         pChecked = True
                         pEnabled = True
@@ -910,7 +914,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
         If CType(o_MM, Application).Documents(False).Count > 0 Then
             Dim o_map As Document
             o_map = CType(o_MM, Application).ActiveDocument
-            If o_map.Selection.PrimaryTopic.Task.HasStartDate Then
+            If o_map.Selection.PrimaryTopic IsNot Nothing AndAlso o_map.Selection.PrimaryTopic.Task.HasStartDate Then
                 pChecked = False
                 pEnabled = True
                 Exit Sub
@@ -1973,10 +1977,9 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
             s_lessonName = o_newLesson.txtLessonName.Text
             s_lessonKeywords = o_newLesson.txtLessonKeywords.Text
             MCreateLesson.NewLesson(s_lessonCat, s_lessonName, s_lessonKeywords, o_primeTopic)
-        Else
-            o_newLesson.Close()
-            o_newLesson.Dispose()
         End If
+        o_newLesson.Close()
+        o_newLesson.Dispose()
         o_primeTopic = Nothing
     End Sub
 
@@ -2131,6 +2134,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
         ' throws. That exception reaches the handler in OnConnection.
         Dim regSubKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(regSubKeyString)
         Dim regLocalLib = CType(regSubKey.GetValue("LocalLibraryDirectory"), String)
+        regSubKey.Close()
 
         Dim missingBuiltInKeysFilePath = regLocalLib + "\Map Parts\Waiting Tasks awaiting input.mmmp"
         ' An existing map part is never overwritten.

@@ -13,9 +13,10 @@ Module MFirstInstallOrUpdate
             My.Settings.settT4MVersion = Version().ToString
             My.Settings.Save()
         Else
-            ' Version text is compared as strings. Setting the flag True here holds back the
-            ' prompt in CheckForT4MUpdate until a later run finds matching versions and clears it.
-            If My.Settings.settT4MVersion < Version().ToString Then
+            ' Versions are compared by their numeric parts, so 1.10 ranks above 1.9. Setting the
+            ' flag True here holds back the prompt in CheckForT4MUpdate until a later run finds
+            ' matching versions and clears it.
+            If New System.Version(My.Settings.settT4MVersion) < New System.Version(Version()) Then
                 My.Settings.settT4MVersion = Version().ToString
                 My.Settings.settT4MLastUpdateDate = DateTime.UtcNow
                 My.Settings.settUpdateAvailable = True
@@ -110,6 +111,10 @@ Module MFirstInstallOrUpdate
             request = System.Net.WebRequest.Create(url)
             response = request.GetResponse
             Return True
+        Catch ex As System.Net.WebException
+            ' An error status carries its response, which Finally closes as well.
+            response = ex.Response
+            Return False
         Catch
             Return False
         Finally

@@ -46,11 +46,20 @@ Module mTaskActions
                         If thistopic(myTasksURI).GetAttributeValue("a_Parked") = "1" Then
                             thistopic(myTasksURI).SetAttributeValue("a_Parked", "0")
                         End If
+                        ' A task inside one already being moved goes with it and is not copied
+                        ' again on its own.
+                        Dim movedWithParent As Boolean = False
+                        Dim ancestor As Mindjet.MindManager.Interop.Topic = thistopic.ParentTopic
+                        Do While ancestor IsNot Nothing
+                            If doneSubs.Contains(ancestor) Then movedWithParent = True
+                            ancestor = ancestor.ParentTopic
+                        Loop
                         ' Tasks already under _done or _archived, or inside a rollup branch, stay
                         ' put; without this every run would copy them again.
                         If Not (thistopic.ParentTopic(myTasksURI).GetAttributeValue("Topic_Id") = "_done" _
                                 Or thistopic.ParentTopic(myTasksURI).GetAttributeValue("Topic_Id") = "_archived" _
-                                Or thistopic.ParentTopic.IsInRollupBranch) Then
+                                Or thistopic.ParentTopic.IsInRollupBranch _
+                                Or movedWithParent) Then
                             Dim myTempTopic As Mindjet.MindManager.Interop.Topic
                             myTempTopic = mydone.AddSubTopic("New Topic")
                             ' Moving is a copy: the new subtopic takes the task's whole XML,

@@ -130,10 +130,16 @@ Public Class FrmSettings
         ' indexes 0 to 8 map to "0%" to "100%" (for example, 4 is "50%").
         cboTaskPriority.SelectedIndex = taskPriority
         cboTaskProgress.SelectedIndex = taskProgress
-        ' For Soon, numDueDateProximity still holds the previous type's value while this line
-        ' runs, so a stored date add equal to that old value is lowered by one here by
-        ' nudDatePlus_ValueChanged. The value must also lie within the control's Minimum and
-        ' Maximum, which the designer leaves at 0 and 100, or the assignment throws.
+        ' Backlog, Tomorrow and Today pass 0, so the hidden proximity field falls back to 7; for
+        ' example, 0 gives 7. It is set before the date add, so nudDatePlus_ValueChanged compares
+        ' Soon's stored date add with Soon's own proximity, not the previous type's.
+        If dueDateProximity > 0 Then
+            numDueDateProximity.Value = dueDateProximity
+        Else
+            numDueDateProximity.Value = 7
+        End If
+        ' The value must lie within the control's Minimum and Maximum, which the designer leaves at
+        ' 0 and 100, or the assignment throws.
         nudDatePlus.Value = startDatePlus
         cboDatePlusUnit.SelectedIndex = startDatePlusUnit
         nudTaskDuration.Value = duration
@@ -141,13 +147,6 @@ Public Class FrmSettings
         txtResources.Text = resources
         cbxMilestone.Checked = milestone
         cbxIncludeNotes.Checked = notes
-        ' Backlog, Tomorrow and Today pass 0, so the hidden proximity field falls back to 7; for
-        ' example, 0 gives 7.
-        If dueDateProximity > 0 Then
-            numDueDateProximity.Value = dueDateProximity
-        Else
-            numDueDateProximity.Value = 7
-        End If
     End Sub
     ''' <summary>
     ''' The btnApply_Click handler is fired when the apply or the apply and close button is clicked.

@@ -78,6 +78,10 @@ Module MCheckForUpdates
             request = System.Net.WebRequest.Create(url)
             response = request.GetResponse
             Return True
+        Catch ex As System.Net.WebException
+            ' An error status carries its response, which Finally closes as well.
+            response = ex.Response
+            Return False
         Catch
             Return False
         Finally

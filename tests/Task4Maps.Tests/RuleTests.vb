@@ -46,6 +46,14 @@ Public Class RuleTests
         Assert.Equal(Date.Today, host.Category("_done").SubTopics.Cast(Of MM.Topic)()(1).Task.DueDate)
         Assert.Equal("0", host.Category("_done").SubTopics.Cast(Of MM.Topic)()(2)(AddinHost.URI).GetAttributeValue("a_Parked"))
         Assert.Equal({"no strip"}, host.Tasks("_soon"))
+        ' A done task with a done subtask moves once, the subtask inside it.
+        Dim parent As MM.Topic = host.AddTask("_today", "parent", 0, 100)
+        Dim child As MM.Topic = parent.AddSubTopic("child")
+        child.Task.Complete = 100
+        child.AddControlStripType("cs_topicTaskEditor")
+        host.Click("cmdRefreshMap")
+        Assert.Equal({"already", "undated", "parked", "parent"}, host.Tasks("_done"))
+        Assert.Equal("child", host.Category("_done").SubTopics.Cast(Of MM.Topic)()(3).SubTopics.Cast(Of MM.Topic).Single().Text)
     End Sub
 
     <Fact>
@@ -180,6 +188,11 @@ Public Class RuleTests
         Next
         ' Sorting needs a category; the central topic is refused.
         Assert.Equal(Tuple.Create(False, False), host.State("cmdFilterPriority"))
+        ' With nothing selected, the commands on the selected topic are off.
+        host.App.ActiveDocument.Selection.PrimaryTopic = Nothing
+        For Each name In {"cmdQuickParkTask", "cmdQuickLessonTask", "cmdMouseConvertTopic"}
+            Assert.Equal(Tuple.Create(False, False), host.State(name))
+        Next
         host.Category("_soon").SelectOnly()
         Assert.Equal(Tuple.Create(True, False), host.State("cmdFilterDueDate", False))
         ' A lesson needs a task with a start date.
