@@ -455,7 +455,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' namespace, enabled and checked keep the values passed in.
     ''' </summary>
     Sub cmdRefreshMap_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdRefreshMap.UpdateState
-        If CType(o_MM, Application).Documents(False).Count > 0 Then
+        If o_MM.Documents(False).Count > 0 Then
             Try
                 If o_MM.ActiveDocument IsNot Nothing Then
                     If o_MM.ActiveDocument.CentralTopic.HasAttributesNamespace("http://www.brimevia.co.uk/Task4Maps") = True Then
@@ -492,7 +492,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' as passed in.
     ''' </summary>
     Sub cmdAutoSchedule_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdAutoSchedule.UpdateState
-        If CType(o_MM, Application).Documents(False).Count > 0 Then
+        If o_MM.Documents(False).Count > 0 Then
             Try
                 If o_MM.ActiveDocument IsNot Nothing Then
                     If o_MM.ActiveDocument.CentralTopic.HasAttributesNamespace("http://www.brimevia.co.uk/Task4Maps") = True Then
@@ -525,8 +525,8 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' </summary>
     Sub cmdQuickBacklogTask_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdQuickBacklogTask.UpdateState
         Try
-            If CType(o_MM, Application).Documents(False).Count > 0 Then
-                If CType(o_MM, Application).ActiveDocument IsNot Nothing Then
+            If o_MM.Documents(False).Count > 0 Then
+                If o_MM.ActiveDocument IsNot Nothing Then
                     If o_MM.ActiveDocument.CentralTopic.HasAttributesNamespace("http://www.brimevia.co.uk/Task4Maps") = True Then
                         pChecked = False
                         pEnabled = True
@@ -548,8 +548,8 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' </summary>
     Sub cmdQuickSoonTask_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdQuickSoonTask.UpdateState
         Try
-            If CType(o_MM, Application).Documents(False).Count > 0 Then
-                If CType(o_MM, Application).ActiveDocument IsNot Nothing Then
+            If o_MM.Documents(False).Count > 0 Then
+                If o_MM.ActiveDocument IsNot Nothing Then
                     If o_MM.ActiveDocument.CentralTopic.HasAttributesNamespace("http://www.brimevia.co.uk/Task4Maps") = True Then
                         pChecked = False
                         pEnabled = True
@@ -571,8 +571,8 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' </summary>
     Sub cmdQuickTodayTask_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdQuickTodayTask.UpdateState
         Try
-            If CType(o_MM, Application).Documents(False).Count > 0 Then
-                If CType(o_MM, Application).ActiveDocument IsNot Nothing Then
+            If o_MM.Documents(False).Count > 0 Then
+                If o_MM.ActiveDocument IsNot Nothing Then
                     If o_MM.ActiveDocument.CentralTopic.HasAttributesNamespace("http://www.brimevia.co.uk/Task4Maps") = True Then
                         pChecked = False
                         pEnabled = True
@@ -595,8 +595,8 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' </summary>
     Sub cmdQuickTomorrowTask_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdQuickTomorrowTask.UpdateState
         Try
-            If CType(o_MM, Application).Documents(False).Count > 0 Then
-                If CType(o_MM, Application).ActiveDocument IsNot Nothing Then
+            If o_MM.Documents(False).Count > 0 Then
+                If o_MM.ActiveDocument IsNot Nothing Then
                     If o_MM.ActiveDocument.CentralTopic.HasAttributesNamespace("http://www.brimevia.co.uk/Task4Maps") = True Then
                         pChecked = False
                         pEnabled = True
@@ -644,7 +644,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' </summary>
     Sub cmdFitMap_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdFitMap.UpdateState
         Try
-            If CType(o_MM, Application).Documents(False).Count > 0 Then
+            If o_MM.Documents(False).Count > 0 Then
                 pChecked = False
                 pEnabled = True
             Else
@@ -688,9 +688,9 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' namespace. With no selected topic, the state is left as passed in.
     ''' </summary>
     Sub cmdFilterDueDate_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdFilterDueDate.UpdateState
-        If CType(o_MM, Application).Documents(False).Count > 0 Then
+        If o_MM.Documents(False).Count > 0 Then
             Dim o_primeTopic As Topic
-            o_primeTopic = CType(o_MM, Application).ActiveDocument.Selection.PrimaryTopic
+            o_primeTopic = o_MM.ActiveDocument.Selection.PrimaryTopic
             If o_primeTopic Is Nothing Then
             Else
                 Try
@@ -711,9 +711,9 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' Same rule as cmdFilterDueDate_UpdateState.
     ''' </summary>
     Sub cmdFilterPriority_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdFilterPriority.UpdateState
-        If CType(o_MM, Application).Documents(False).Count > 0 Then
+        If o_MM.Documents(False).Count > 0 Then
             Dim o_primeTopic As Topic
-            o_primeTopic = CType(o_MM, Application).ActiveDocument.Selection.PrimaryTopic
+            o_primeTopic = o_MM.ActiveDocument.Selection.PrimaryTopic
             If o_primeTopic Is Nothing Then
             Else
                 Try
@@ -736,8 +736,8 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' no document open, the state is left as passed in.
     ''' </summary>
     Sub cmdFocusFuture_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdFocusFuture.UpdateState
-        If CType(o_MM, Application).Documents(False).Count > 0 Then
-            If CType(o_MM, Application).ActiveDocument.CentralTopic.HasAttributesNamespace("http://www.brimevia.co.uk/Task4Maps") = True Then
+        If o_MM.Documents(False).Count > 0 Then
+            If o_MM.ActiveDocument.CentralTopic.HasAttributesNamespace("http://www.brimevia.co.uk/Task4Maps") = True Then
                 pEnabled = True
                 pChecked = False
             Else
@@ -751,8 +751,8 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' Same rule as cmdFocusFuture_UpdateState.
     ''' </summary>
     Sub cmdFocusPast_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdFocusPast.UpdateState
-        If CType(o_MM, Application).Documents(False).Count > 0 Then
-            If CType(o_MM, Application).ActiveDocument.CentralTopic.HasAttributesNamespace("http://www.brimevia.co.uk/Task4Maps") = True Then
+        If o_MM.Documents(False).Count > 0 Then
+            If o_MM.ActiveDocument.CentralTopic.HasAttributesNamespace("http://www.brimevia.co.uk/Task4Maps") = True Then
                 pEnabled = True
                 pChecked = False
             Else
@@ -766,8 +766,8 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' Same rule as cmdFocusFuture_UpdateState.
     ''' </summary>
     Sub cmdFocusPresent_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdFocusPresent.UpdateState
-        If CType(o_MM, Application).Documents(False).Count > 0 Then
-            If CType(o_MM, Application).ActiveDocument.CentralTopic.HasAttributesNamespace("http://www.brimevia.co.uk/Task4Maps") = True Then
+        If o_MM.Documents(False).Count > 0 Then
+            If o_MM.ActiveDocument.CentralTopic.HasAttributesNamespace("http://www.brimevia.co.uk/Task4Maps") = True Then
                 pEnabled = True
                 pChecked = False
             Else
@@ -781,8 +781,8 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' Same rule as cmdFocusFuture_UpdateState.
     ''' </summary>
     Sub cmdShowAll_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdShowAll.UpdateState
-        If CType(o_MM, Application).Documents(False).Count > 0 Then
-            If CType(o_MM, Application).ActiveDocument.CentralTopic.HasAttributesNamespace("http://www.brimevia.co.uk/Task4Maps") = True Then
+        If o_MM.Documents(False).Count > 0 Then
+            If o_MM.ActiveDocument.CentralTopic.HasAttributesNamespace("http://www.brimevia.co.uk/Task4Maps") = True Then
                 pEnabled = True
                 pChecked = False
             Else
@@ -828,11 +828,11 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' strip. The strip is tested first, so a tagged topic always offers Clean.
     ''' </summary>
     Sub cmdMouseConvertTopic_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdMouseConvertTopic.UpdateState
-        If CType(o_MM, Application).Documents(False).Count > 0 Then
+        If o_MM.Documents(False).Count > 0 Then
             Dim o_Map As Document
             Dim o_primeTopic As Topic
 
-            o_Map = CType(o_MM, Application).ActiveDocument
+            o_Map = o_MM.ActiveDocument
 
             ' An empty selection, or any selection that is not a topic, disables the command.
             If o_Map.Selection.PrimaryObject IsNot Nothing AndAlso o_Map.Selection.PrimaryObject.Type = MmDocumentObjectType.mmDocumentObjectTypeTopic Then
@@ -876,9 +876,9 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' and checked keep the values passed in.
     ''' </summary>
     Sub cmdQuickParkTask_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdQuickParkTask.UpdateState
-        If CType(o_MM, Application).Documents(False).Count > 0 Then
+        If o_MM.Documents(False).Count > 0 Then
             Dim o_Map As Document
-            o_Map = CType(o_MM, Application).ActiveDocument
+            o_Map = o_MM.ActiveDocument
             If o_Map.CentralTopic.HasAttributesNamespace("http://www.brimevia.co.uk/Task4Maps") = True Then
                 Dim o_primeTopic As Topic
                 o_primeTopic = o_Map.Selection.PrimaryTopic
@@ -911,9 +911,9 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
         End If
     End Sub
     Sub cmdQuickLessonTask_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdQuickLessonTask.UpdateState
-        If CType(o_MM, Application).Documents(False).Count > 0 Then
+        If o_MM.Documents(False).Count > 0 Then
             Dim o_map As Document
-            o_map = CType(o_MM, Application).ActiveDocument
+            o_map = o_MM.ActiveDocument
             If o_map.Selection.PrimaryTopic IsNot Nothing AndAlso o_map.Selection.PrimaryTopic.Task.HasStartDate Then
                 pChecked = False
                 pEnabled = True
@@ -933,10 +933,10 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' category has at least one subtopic, not that it is visible.
     ''' </summary>
     Sub cmdShowParked_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdShowParked.UpdateState
-        If CType(o_MM, Application).Documents(False).Count > 0 Then
+        If o_MM.Documents(False).Count > 0 Then
             Dim o_Map As Document
             Dim o_Topic As Topic
-            o_Map = CType(o_MM, Application).ActiveDocument
+            o_Map = o_MM.ActiveDocument
             o_Topic = o_Map.Selection.PrimaryTopic
 
             ' Only the first topic with this id is used; the loop ends at the first match.
@@ -977,10 +977,10 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' as passed in.
     ''' </summary>
     Sub cmdShowFuture_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdShowFuture.UpdateState
-        If CType(o_MM, Application).Documents(False).Count > 0 Then
+        If o_MM.Documents(False).Count > 0 Then
             Dim o_Map As Document
             Dim o_Topic As Topic
-            o_Map = CType(o_MM, Application).ActiveDocument
+            o_Map = o_MM.ActiveDocument
             o_Topic = o_Map.Selection.PrimaryTopic
             For Each o_Topic In o_Map.Range(MmRange.mmRangeAllTopics, True)
                 If o_Topic.Attributes("http://www.brimevia.co.uk/Task4Maps").GetAttributeValue("Topic_Id") = "_future" Then
@@ -1006,10 +1006,10 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' Same rule as cmdShowFuture_UpdateState, for the topic whose Topic_Id is "_present".
     ''' </summary>
     Sub cmdShowPresent_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdShowPresent.UpdateState
-        If CType(o_MM, Application).Documents(False).Count > 0 Then
+        If o_MM.Documents(False).Count > 0 Then
             Dim o_Map As Document
             Dim o_Topic As Topic
-            o_Map = CType(o_MM, Application).ActiveDocument
+            o_Map = o_MM.ActiveDocument
             o_Topic = o_Map.Selection.PrimaryTopic
             For Each o_Topic In o_Map.Range(MmRange.mmRangeAllTopics, True)
                 If o_Topic.Attributes("http://www.brimevia.co.uk/Task4Maps").GetAttributeValue("Topic_Id") = "_present" Then
@@ -1035,10 +1035,10 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' Same rule as cmdShowFuture_UpdateState, for the topic whose Topic_Id is "_past".
     ''' </summary>
     Sub cmdShowPast_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdShowPast.UpdateState
-        If CType(o_MM, Application).Documents(False).Count > 0 Then
+        If o_MM.Documents(False).Count > 0 Then
             Dim o_Map As Document
             Dim o_Topic As Topic
-            o_Map = CType(o_MM, Application).ActiveDocument
+            o_Map = o_MM.ActiveDocument
             o_Topic = o_Map.Selection.PrimaryTopic
 
             For Each o_Topic In o_Map.Range(MmRange.mmRangeAllTopics, True)
@@ -1266,9 +1266,9 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
                 Exit Sub
             End If
 
-            If CType(o_MM, Application).Documents(False).Count > 0 Then
+            If o_MM.Documents(False).Count > 0 Then
                 ' Exit Sub on a match skips the Open below.
-                For Each o_openMap As Document In CType(o_MM, Application).Documents(False)
+                For Each o_openMap As Document In o_MM.Documents(False)
                     If o_openMap.FullName = o_selFile Then
                         o_openMap.Activate()
                         whileFlg = True
@@ -1278,7 +1278,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
                 Next
             End If
             If whileFlg = False Then
-                CType(o_MM, Application).Documents(False).Open(o_selFile, "", True)
+                o_MM.Documents(False).Open(o_selFile, "", True)
             End If
 
         Catch ex As Exception
@@ -1324,7 +1324,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
         Dim o_tskTopic As Topic
         Dim o_tskSubTopic As Topic
 
-        o_tskMap = CType(o_MM, Application).ActiveDocument
+        o_tskMap = o_MM.ActiveDocument
         o_tskTopic = o_tskMap.CentralTopic
 
         ' Reassigning o_tskTopic inside the loop does not change what For Each visits; the next
@@ -1431,7 +1431,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
         Dim o_tskTopic As Topic
         Dim o_tskSubTopic As Topic
 
-        o_tskMap = CType(o_MM, Application).ActiveDocument
+        o_tskMap = o_MM.ActiveDocument
         o_tskTopic = o_tskMap.CentralTopic
 
         For Each o_tskTopic In o_tskMap.Range(MmRange.mmRangeAllTopics, False)
@@ -1520,7 +1520,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
         Dim o_tskTopic As Topic
         Dim o_tskSubTopic As Topic
 
-        o_tskMap = CType(o_MM, Application).ActiveDocument
+        o_tskMap = o_MM.ActiveDocument
         o_tskTopic = o_tskMap.CentralTopic
 
         For Each o_tskTopic In o_tskMap.Range(MmRange.mmRangeAllTopics, False)
@@ -1607,7 +1607,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
         Dim o_tskTopic As Topic
         Dim o_tskSubTopic As Topic
 
-        o_tskMap = CType(o_MM, Application).ActiveDocument
+        o_tskMap = o_MM.ActiveDocument
         o_tskTopic = o_tskMap.CentralTopic
 
         For Each o_tskTopic In o_tskMap.Range(MmRange.mmRangeAllTopics, False)
@@ -1731,7 +1731,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     Sub cmdTask4MapsUserGuide_Click() Handles updateCmd4.Click
         Try
 
-            CType(o_MM, Application).Documents(False).Open(task4mapsVariables.pathUserGuide & "Task4Maps User Guide.mmap", "", True)
+            o_MM.Documents(False).Open(task4mapsVariables.pathUserGuide & "Task4Maps User Guide.mmap", "", True)
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try
@@ -1753,7 +1753,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     Sub cmdMakeMapDefault_Click() Handles cmdMakeMapDefault.Click
         Dim o_Map As Document
 
-        If CType(o_MM, Application).Documents(False).Count > 0 Then
+        If o_MM.Documents(False).Count > 0 Then
             o_Map = o_MM.ActiveDocument
 
             Dim s_CurrentFilePath As String = ""
@@ -1881,7 +1881,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
         Dim o_Map As Document
         Dim o_primeTopic As Topic
 
-        o_Map = CType(o_MM, Application).ActiveDocument
+        o_Map = o_MM.ActiveDocument
 
         If o_Map.Selection.PrimaryObject.Type = MmDocumentObjectType.mmDocumentObjectTypeTopic Then
             o_primeTopic = o_Map.Selection.PrimaryTopic
@@ -1952,7 +1952,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     Sub OpenLessonsMap() Handles cmdOpenLessonsMap.Click
         Dim s_filePath As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\BrimeVia\Task4Maps\" & "T4M LLD.mmap"
         If System.IO.File.Exists(s_filePath) = True Then
-            Dim o_Map As Document = CType(o_MM, Application).Documents(False).Open(s_filePath, "", True)
+            Dim o_Map As Document = o_MM.Documents(False).Open(s_filePath, "", True)
             o_Map.Activate()
             o_Map.Zoom(MmZoomOption.mmZoomOptionFit100Percent)
         Else
@@ -1971,7 +1971,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
         Dim s_lessonKeywords As String
 
         o_newLesson = New Dialogs.FrmNewLesson
-        o_primeTopic = CType(o_MM, Application).ActiveDocument.Selection.PrimaryTopic
+        o_primeTopic = o_MM.ActiveDocument.Selection.PrimaryTopic
         If o_newLesson.ShowDialog() = DialogResult.OK Then
             s_lessonCat = o_newLesson.cbxLessonCategory.Text
             s_lessonName = o_newLesson.txtLessonName.Text
@@ -1994,8 +1994,8 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
         Dim o_Map As Document
         Dim o_primeTopic As Topic
 
-        o_Map = CType(o_MM, Application).ActiveDocument
-        If CType(o_MM, Application).ActiveDocument.Selection.PrimaryObject.Type = MmDocumentObjectType.mmDocumentObjectTypeTopic Then
+        o_Map = o_MM.ActiveDocument
+        If o_MM.ActiveDocument.Selection.PrimaryObject.Type = MmDocumentObjectType.mmDocumentObjectTypeTopic Then
             o_primeTopic = o_Map.Selection.PrimaryTopic
             If o_primeTopic.Attributes("http://www.brimevia.co.uk/Task4Maps").GetAttributeValue("a_Parked") = "1" Then
                 o_primeTopic.Attributes("http://www.brimevia.co.uk/Task4Maps").SetAttributeValue("a_Parked", "0")
@@ -2018,7 +2018,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
         Dim o_Map As Document
         Dim o_primeTopic As Topic
 
-        o_Map = CType(o_MM, Application).ActiveDocument
+        o_Map = o_MM.ActiveDocument
 
         For Each o_primeTopic In o_Map.Range(MmRange.mmRangeAllTopics, True)
             If o_primeTopic.Attributes("http://www.brimevia.co.uk/Task4Maps").GetAttributeValue("Topic_Id") = "_parked" Then
@@ -2041,7 +2041,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
         Dim o_Map As Document
         Dim o_primeTopic As Topic
 
-        o_Map = CType(o_MM, Application).ActiveDocument
+        o_Map = o_MM.ActiveDocument
 
         For Each o_primeTopic In o_Map.Range(MmRange.mmRangeAllTopics, True)
             If o_primeTopic.Attributes("http://www.brimevia.co.uk/Task4Maps").GetAttributeValue("Topic_Id") = "_future" Then
@@ -2063,7 +2063,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
         Dim o_Map As Document
         Dim o_primeTopic As Topic
 
-        o_Map = CType(o_MM, Application).ActiveDocument
+        o_Map = o_MM.ActiveDocument
 
         For Each o_primeTopic In o_Map.Range(MmRange.mmRangeAllTopics, True)
             If o_primeTopic.Attributes("http://www.brimevia.co.uk/Task4Maps").GetAttributeValue("Topic_Id") = "_present" Then
@@ -2085,7 +2085,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
         Dim o_Map As Document
         Dim o_primeTopic As Topic
 
-        o_Map = CType(o_MM, Application).ActiveDocument
+        o_Map = o_MM.ActiveDocument
 
         For Each o_primeTopic In o_Map.Range(MmRange.mmRangeAllTopics, True)
             If o_primeTopic.Attributes("http://www.brimevia.co.uk/Task4Maps").GetAttributeValue("Topic_Id") = "_past" Then
@@ -2123,7 +2123,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' </summary>
     Public Sub CheckMapParts()
 
-        Dim version = CType(o_MM, Application).Version
+        Dim version = o_MM.Version
         Dim verToFind As Integer = version.IndexOf(".", StringComparison.Ordinal)
         If verToFind >= 0 Then
             version = version.Substring(0, verToFind)

@@ -10,18 +10,18 @@ Module MFirstInstallOrUpdate
         If t4mFirstInstall = Date.MinValue Then
             My.Settings.settT4MFirstInstall = DateTime.UtcNow
             My.Settings.settT4MLastUpdateDate = DateTime.UtcNow
-            My.Settings.settT4MVersion = Version().ToString
+            My.Settings.settT4MVersion = Version()
             My.Settings.Save()
         Else
             ' Versions are compared by their numeric parts, so 1.10 ranks above 1.9. Setting the
             ' flag True here holds back the prompt in CheckForT4MUpdate until a later run finds
             ' matching versions and clears it.
             If New System.Version(My.Settings.settT4MVersion) < New System.Version(Version()) Then
-                My.Settings.settT4MVersion = Version().ToString
+                My.Settings.settT4MVersion = Version()
                 My.Settings.settT4MLastUpdateDate = DateTime.UtcNow
                 My.Settings.settUpdateAvailable = True
                 My.Settings.Save()
-            ElseIf My.Settings.settT4MVersion = Version().ToString Then
+            ElseIf My.Settings.settT4MVersion = Version() Then
                 My.Settings.settUpdateAvailable = False
                 My.Settings.Save()
             End If
