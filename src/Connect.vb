@@ -62,10 +62,10 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     Dim ConnectedFlg As Boolean = False
     Dim UpdateCtrl As Control
 
-    Private WithEvents updateCmd1 As Command
-    Private WithEvents updateCmd2 As Command
-    Private WithEvents updateCmd3 As Command
-    Private WithEvents updateCmd4 As Command
+    Private WithEvents cmdMoreAddins As Command
+    Private WithEvents cmdDownloadUpdate As Command
+    Private WithEvents cmdSettings As Command
+    Private WithEvents cmdUserGuide As Command
     Private WithEvents cmdMouseConvertTopic As Command
 
     ''' <summary>
@@ -311,23 +311,23 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
                 cmdFocusPresent.AutomaticCallbackContext = False
                 appRibbonGroupTask4MapsViews.GroupControls.AddButton(cmdFocusPresent, 0)
 
-                ' The four updateCmd commands get no group of their own; they become the dropdown
+                ' These four commands get no group of their own; they become the dropdown
                 ' entries of the About two-part button below.
-                updateCmd4 = o_MM.Commands.Add(AddinProgIdAttr, "updateCmd4")
-                updateCmd4.ImagePath = task4mapsVariables.pathImagesRibbonTask4Maps & "Help_16.png"
-                updateCmd4.Caption = "User Guide (Map)"
+                cmdUserGuide = o_MM.Commands.Add(AddinProgIdAttr, "updateCmd4")
+                cmdUserGuide.ImagePath = task4mapsVariables.pathImagesRibbonTask4Maps & "Help_16.png"
+                cmdUserGuide.Caption = "User Guide (Map)"
 
-                updateCmd1 = o_MM.Commands.Add(AddinProgIdAttr, "updateCmd1")
-                updateCmd1.ImagePath = task4mapsVariables.pathImagesRibbonTask4Maps & "More_Addins_16.png"
-                updateCmd1.Caption = "More great MindManagare Add-ins"
+                cmdMoreAddins = o_MM.Commands.Add(AddinProgIdAttr, "updateCmd1")
+                cmdMoreAddins.ImagePath = task4mapsVariables.pathImagesRibbonTask4Maps & "More_Addins_16.png"
+                cmdMoreAddins.Caption = "More great MindManagare Add-ins"
 
-                updateCmd2 = o_MM.Commands.Add(AddinProgIdAttr, "updateCmd2")
-                updateCmd2.ImagePath = task4mapsVariables.pathImagesRibbonTask4Maps & "Update_16.png"
-                updateCmd2.Caption = "Update available - Click to download"
+                cmdDownloadUpdate = o_MM.Commands.Add(AddinProgIdAttr, "updateCmd2")
+                cmdDownloadUpdate.ImagePath = task4mapsVariables.pathImagesRibbonTask4Maps & "Update_16.png"
+                cmdDownloadUpdate.Caption = "Update available - Click to download"
 
-                updateCmd3 = o_MM.Commands.Add(AddinProgIdAttr, "updateCmd3")
-                updateCmd3.ImagePath = task4mapsVariables.pathImagesRibbonTask4Maps & "Settings_16.png"
-                updateCmd3.Caption = "Settings"
+                cmdSettings = o_MM.Commands.Add(AddinProgIdAttr, "updateCmd3")
+                cmdSettings.ImagePath = task4mapsVariables.pathImagesRibbonTask4Maps & "Settings_16.png"
+                cmdSettings.Caption = "Settings"
 
 
                 cmdTask4MapsUdpdate = o_MM.Commands.Add(AddinProgIdAttr, "cmdTask4MapsUdpdate")
@@ -341,10 +341,10 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
                 ' more add-ins and the update entry, in that order.
                 UpdateCtrl = appRibbonGroupTask4MapsResource.GroupControls.AddTwoPartButton(cmdTask4MapsUdpdate)
 
-                UpdateCtrl.Controls.AddButton(updateCmd4)
-                UpdateCtrl.Controls.AddButton(updateCmd3)
-                UpdateCtrl.Controls.AddButton(updateCmd1)
-                UpdateCtrl.Controls.AddButton(updateCmd2)
+                UpdateCtrl.Controls.AddButton(cmdUserGuide)
+                UpdateCtrl.Controls.AddButton(cmdSettings)
+                UpdateCtrl.Controls.AddButton(cmdMoreAddins)
+                UpdateCtrl.Controls.AddButton(cmdDownloadUpdate)
 
                 ' The name "cs_topicTaskEditor" must be identical everywhere it appears. The quick
                 ' tasks and Convert Topic add it, Convert Topic removes it, and OnDisconnection
@@ -410,10 +410,10 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
                 Marshal.ReleaseComObject(cs_topicTaskEditor)
                 Marshal.ReleaseComObject(cmdtopicTaskEditor)
                 Marshal.ReleaseComObject(UpdateCtrl)
-                Marshal.ReleaseComObject(updateCmd1)
-                Marshal.ReleaseComObject(updateCmd2)
-                Marshal.ReleaseComObject(updateCmd3)
-                Marshal.ReleaseComObject(updateCmd4)
+                Marshal.ReleaseComObject(cmdMoreAddins)
+                Marshal.ReleaseComObject(cmdDownloadUpdate)
+                Marshal.ReleaseComObject(cmdSettings)
+                Marshal.ReleaseComObject(cmdUserGuide)
                 Marshal.ReleaseComObject(cmdMouseConvertTopic)
 
                 ' Groups are deleted before the tab that holds them.
@@ -629,7 +629,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
             MsgBox(ex.ToString())
         End Try
     End Sub
-    Sub updateCmd3_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles updateCmd3.UpdateState
+    Sub cmdSettings_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdSettings.UpdateState
         Try
             pChecked = False
             pEnabled = True
@@ -792,7 +792,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
         End If
     End Sub
 
-    Sub updateCmd1_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles updateCmd1.UpdateState
+    Sub cmdMoreAddins_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdMoreAddins.UpdateState
         Try
             pChecked = False
             pEnabled = True
@@ -804,16 +804,16 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' When an update is flagged, the entry is checked and shows the download caption. When none is
     ''' flagged, it is hidden from the ribbon.
     ''' </summary>
-    Sub updateCmd2_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles updateCmd2.UpdateState
+    Sub cmdDownloadUpdate_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdDownloadUpdate.UpdateState
         If My.Settings.settUpdateAvailable = True Then
-            updateCmd2.Caption = "Update available - click to download"
+            cmdDownloadUpdate.Caption = "Update available - click to download"
             pChecked = True
         Else
-            updateCmd2.VisibleInRibbon = False
+            cmdDownloadUpdate.VisibleInRibbon = False
         End If
         pEnabled = True
     End Sub
-    Sub updateCmd4_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles updateCmd4.UpdateState
+    Sub cmdUserGuide_UpdateState(ByRef pEnabled As Boolean, ByRef pChecked As Boolean) Handles cmdUserGuide.UpdateState
         Try
             pChecked = False
             pEnabled = True
@@ -1694,7 +1694,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
         End Try
     End Sub
 
-    Sub cmdTask4MapsLicence_Click() Handles updateCmd2.Click
+    Sub cmdDownloadUpdate_Click() Handles cmdDownloadUpdate.Click
         Try
             Process.Start(My.Resources.Download_URL)
         Catch ex As Exception
@@ -1702,7 +1702,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
         End Try
     End Sub
 
-    Sub cmdTask4MapsWeb_Click() Handles updateCmd1.Click
+    Sub cmdTask4MapsWeb_Click() Handles cmdMoreAddins.Click
         Try
             Process.Start("http://www.brimevia.co.uk")
         Catch ex As Exception
@@ -1713,7 +1713,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' <summary>
     ''' Opens the settings dialog and disposes it whatever the result.
     ''' </summary>
-    Sub cmdDownloadUpdate_Click() Handles updateCmd3.Click
+    Sub cmdSettings_Click() Handles cmdSettings.Click
         Try
             Dim settingsForm As New Dialogs.FrmSettings
             If settingsForm.ShowDialog() = DialogResult.OK Then
@@ -1728,7 +1728,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     ''' <summary>
     ''' Opens the user guide map from pathUserGuide. A missing file ends in the message box.
     ''' </summary>
-    Sub cmdTask4MapsUserGuide_Click() Handles updateCmd4.Click
+    Sub cmdTask4MapsUserGuide_Click() Handles cmdUserGuide.Click
         Try
 
             o_MM.Documents(False).Open(task4mapsVariables.pathUserGuide & "Task4Maps User Guide.mmap", "", True)
