@@ -937,7 +937,6 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
             Dim o_Map As Document
             Dim o_Topic As Topic
             o_Map = o_MM.ActiveDocument
-            o_Topic = o_Map.Selection.PrimaryTopic
 
             ' Only the first topic with this id is used; the loop ends at the first match.
             For Each o_Topic In o_Map.Range(MmRange.mmRangeAllTopics, True)
@@ -981,7 +980,6 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
             Dim o_Map As Document
             Dim o_Topic As Topic
             o_Map = o_MM.ActiveDocument
-            o_Topic = o_Map.Selection.PrimaryTopic
             For Each o_Topic In o_Map.Range(MmRange.mmRangeAllTopics, True)
                 If o_Topic.Attributes("http://www.brimevia.co.uk/Task4Maps").GetAttributeValue("Topic_Id") = "_future" Then
                     If o_Topic.Filtered = True Then
@@ -1010,7 +1008,6 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
             Dim o_Map As Document
             Dim o_Topic As Topic
             o_Map = o_MM.ActiveDocument
-            o_Topic = o_Map.Selection.PrimaryTopic
             For Each o_Topic In o_Map.Range(MmRange.mmRangeAllTopics, True)
                 If o_Topic.Attributes("http://www.brimevia.co.uk/Task4Maps").GetAttributeValue("Topic_Id") = "_present" Then
                     If o_Topic.Filtered = True Then
@@ -1039,7 +1036,6 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
             Dim o_Map As Document
             Dim o_Topic As Topic
             o_Map = o_MM.ActiveDocument
-            o_Topic = o_Map.Selection.PrimaryTopic
 
             For Each o_Topic In o_Map.Range(MmRange.mmRangeAllTopics, True)
                 If o_Topic.Attributes("http://www.brimevia.co.uk/Task4Maps").GetAttributeValue("Topic_Id") = "_past" Then
@@ -1071,7 +1067,6 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
         Dim o_Map As Document
         Dim o_primeTopic As Topic
         Dim o_Form As frmTopicTaskEditor
-        Dim ocoord As Point
 
         o_Map = o_MM.ActiveDocument
         o_primeTopic = o_MM.ActiveDocument.Selection.PrimaryTopic
@@ -1080,8 +1075,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
         o_Form = New frmTopicTaskEditor
 
         'Popup the dialogue box at the mouse position
-        ocoord = Windows.Forms.Cursor.Position
-        o_Form.Location = ocoord
+        o_Form.Location = Windows.Forms.Cursor.Position
 
         'Set the values of the form elements based on present values
         o_Form.dtpTE.Value = o_primeTopic.Task.DueDate
@@ -1258,7 +1252,7 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
         openFileDialog1.Filter = "mmap files (*.mmap)|*.mmap|All files (*.*)|*.*"
         openFileDialog1.InitialDirectory = task4mapsVariables.pathMyTask4Maps
         openFileDialog1.RestoreDirectory = True
-        Dim whileFlg As Boolean = False
+        Dim alreadyOpenFlg As Boolean = False
         Try
             If openFileDialog1.ShowDialog() = DialogResult.OK Then
                 o_selFile = openFileDialog1.FileName
@@ -1271,13 +1265,13 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
                 For Each o_openMap As Document In o_MM.Documents(False)
                     If o_openMap.FullName = o_selFile Then
                         o_openMap.Activate()
-                        whileFlg = True
+                        alreadyOpenFlg = True
                         Exit Sub
-                    Else : whileFlg = False
+                    Else : alreadyOpenFlg = False
                     End If
                 Next
             End If
-            If whileFlg = False Then
+            If alreadyOpenFlg = False Then
                 o_MM.Documents(False).Open(o_selFile, "", True)
             End If
 
@@ -1322,21 +1316,20 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     Sub cmdQuickBacklogTask_Click() Handles cmdQuickBacklogTask.Click
         Dim o_tskMap As Document
         Dim o_tskTopic As Topic
-        Dim o_tskSubTopic As Topic
+        Dim o_tskCategory As Topic
 
         o_tskMap = o_MM.ActiveDocument
-        o_tskTopic = o_tskMap.CentralTopic
 
         ' Reassigning o_tskTopic inside the loop does not change what For Each visits; the next
         ' pass takes the next topic from the range.
         For Each o_tskTopic In o_tskMap.Range(MmRange.mmRangeAllTopics, False)
             If o_tskTopic.Attributes("http://www.brimevia.co.uk/Task4Maps").GetAttributeValue("Topic_Id") = "_backlog" Then
-                o_tskSubTopic = o_tskTopic
+                o_tskCategory = o_tskTopic
                 Try
-                    o_tskTopic = o_tskSubTopic.AddSubTopic(My.Settings.settBACText)
+                    o_tskTopic = o_tskCategory.AddSubTopic(My.Settings.settBACText)
                     ' Moves the new task to index 1 of AllSubTopics, so it becomes the first child
                     ' of the category.
-                    o_tskSubTopic.AllSubTopics.Insert(o_tskTopic, 1)
+                    o_tskCategory.AllSubTopics.Insert(o_tskTopic, 1)
                     o_tskTopic.Task.Complete = progressPercent(My.Settings.settBACProgress)
                     o_tskTopic.Task.StartDate = Nothing
                     ' The due date counts from today's date. A settBACDDateAdd of 3 on a Monday
@@ -1429,17 +1422,16 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     Sub cmdQuickSoonTask_Click() Handles cmdQuickSoonTask.Click
         Dim o_tskMap As Document
         Dim o_tskTopic As Topic
-        Dim o_tskSubTopic As Topic
+        Dim o_tskCategory As Topic
 
         o_tskMap = o_MM.ActiveDocument
-        o_tskTopic = o_tskMap.CentralTopic
 
         For Each o_tskTopic In o_tskMap.Range(MmRange.mmRangeAllTopics, False)
             If o_tskTopic.Attributes("http://www.brimevia.co.uk/Task4Maps").GetAttributeValue("Topic_Id") = "_soon" Then
-                o_tskSubTopic = o_tskTopic
+                o_tskCategory = o_tskTopic
                 Try
-                    o_tskTopic = o_tskSubTopic.AddSubTopic(My.Settings.settSOOText)
-                    o_tskSubTopic.AllSubTopics.Insert(o_tskTopic, 1)
+                    o_tskTopic = o_tskCategory.AddSubTopic(My.Settings.settSOOText)
+                    o_tskCategory.AllSubTopics.Insert(o_tskTopic, 1)
                     o_tskTopic.Task.Complete = progressPercent(My.Settings.settSOOProgress)
                     o_tskTopic.Task.StartDate = Nothing
                     o_tskTopic.Task.DueDate = Date.Today.AddDays(My.Settings.settSOODDateAdd)
@@ -1480,7 +1472,6 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
                         o_tskTopic.Task.SetDuration(MmDurationUnit.mmDurationUnitWeek, My.Settings.settSOODuration)
                     ElseIf My.Settings.settSOODurationUnit = 4 Then
                         o_tskTopic.Task.DurationUnit = MmDurationUnit.mmDurationUnitMonth
-                        o_tskTopic.Task.DurationUnit = MmDurationUnit.mmDurationUnitMonth
                         o_tskTopic.Task.SetDuration(MmDurationUnit.mmDurationUnitMonth, My.Settings.settSOODuration)
                     End If
 
@@ -1518,17 +1509,16 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     Sub cmdQuickTodayTask_Click() Handles cmdQuickTodayTask.Click
         Dim o_tskMap As Document
         Dim o_tskTopic As Topic
-        Dim o_tskSubTopic As Topic
+        Dim o_tskCategory As Topic
 
         o_tskMap = o_MM.ActiveDocument
-        o_tskTopic = o_tskMap.CentralTopic
 
         For Each o_tskTopic In o_tskMap.Range(MmRange.mmRangeAllTopics, False)
             If o_tskTopic.Attributes("http://www.brimevia.co.uk/Task4Maps").GetAttributeValue("Topic_Id") = "_today" Then
-                o_tskSubTopic = o_tskTopic
+                o_tskCategory = o_tskTopic
                 Try
-                    o_tskTopic = o_tskSubTopic.AddSubTopic(My.Settings.settTODText)
-                    o_tskSubTopic.AllSubTopics.Insert(o_tskTopic, 1)
+                    o_tskTopic = o_tskCategory.AddSubTopic(My.Settings.settTODText)
+                    o_tskCategory.AllSubTopics.Insert(o_tskTopic, 1)
                     o_tskTopic.Task.Complete = progressPercent(My.Settings.settTODProgress)
                     o_tskTopic.Task.DueDate = Date.Today.AddDays(My.Settings.settTODDDateAdd)
                     o_tskTopic.Task.StartDate = Nothing
@@ -1605,17 +1595,16 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
     Sub cmdQuickTomorrowTask_Click() Handles cmdQuickTomorrowTask.Click
         Dim o_tskMap As Document
         Dim o_tskTopic As Topic
-        Dim o_tskSubTopic As Topic
+        Dim o_tskCategory As Topic
 
         o_tskMap = o_MM.ActiveDocument
-        o_tskTopic = o_tskMap.CentralTopic
 
         For Each o_tskTopic In o_tskMap.Range(MmRange.mmRangeAllTopics, False)
             If o_tskTopic.Attributes("http://www.brimevia.co.uk/Task4Maps").GetAttributeValue("Topic_Id") = "_tomorrow" Then
-                o_tskSubTopic = o_tskTopic
+                o_tskCategory = o_tskTopic
                 Try
-                    o_tskTopic = o_tskSubTopic.AddSubTopic(My.Settings.settTOMText)
-                    o_tskSubTopic.AllSubTopics.Insert(o_tskTopic, 1)
+                    o_tskTopic = o_tskCategory.AddSubTopic(My.Settings.settTOMText)
+                    o_tskCategory.AllSubTopics.Insert(o_tskTopic, 1)
                     o_tskTopic.Task.Complete = progressPercent(My.Settings.settTOMProgress)
                     o_tskTopic.Task.StartDate = Nothing
                     o_tskTopic.Task.DueDate = Date.Today.AddDays(My.Settings.settTOMDDateAdd)
@@ -1655,7 +1644,6 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
                         o_tskTopic.Task.DurationUnit = MmDurationUnit.mmDurationUnitWeek
                         o_tskTopic.Task.SetDuration(MmDurationUnit.mmDurationUnitWeek, My.Settings.settTOMDuration)
                     ElseIf My.Settings.settTOMDurationUnit = 4 Then
-                        o_tskTopic.Task.DurationUnit = MmDurationUnit.mmDurationUnitMonth
                         o_tskTopic.Task.DurationUnit = MmDurationUnit.mmDurationUnitMonth
                         o_tskTopic.Task.SetDuration(MmDurationUnit.mmDurationUnitMonth, My.Settings.settTOMDuration)
                     End If
