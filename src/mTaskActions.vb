@@ -14,7 +14,6 @@ Module mTaskActions
     Public Sub updateTaskDoneStatus()
         'Topics with a task editor whose task is done are moved under the _done topic
 
-        Dim marker As Boolean = True
         Dim mydone As Mindjet.MindManager.Interop.Topic
         Dim doneSubs As New System.Collections.ArrayList
         Dim thistopic As Mindjet.MindManager.Interop.Topic
@@ -33,9 +32,9 @@ Module mTaskActions
 
         For Each thistopic In mydoc.Range(MmRange.mmRangeAllTopics, True)
             If thistopic.ContainsControlStripType("cs_topicTaskEditor") Then
-                ' marker is True, so only done tasks enter this case.
+                ' Only done tasks enter this case.
                 Select Case thistopic.Task.IsDone
-                    Case marker
+                    Case True
                         If (Not thistopic.Task.HasDueDate) Then
                             ' A done task with no due date is given today's, so the 10-day archive
                             ' rule in updateTaskArchiveStatus has a date to measure from.
@@ -159,7 +158,7 @@ Module mTaskActions
 
         Dim mydoc As Mindjet.MindManager.Interop.Document
         Dim thistopic As Mindjet.MindManager.Interop.Topic
-        Dim c2Topic As Mindjet.MindManager.Interop.Topic
+        Dim subTopic As Mindjet.MindManager.Interop.Topic
         Dim cmp As Mindjet.MindManager.Interop.CustomProperty
 
         mydoc = Connect.o_MM.ActiveDocument
@@ -169,8 +168,8 @@ Module mTaskActions
                 Dim durtot As Integer = 0
                 Dim comptot As Integer = 0
                 Dim progtot As Integer = 0
-                For Each c2Topic In thistopic.SubTopics
-                    If c2Topic.IsSubTopic Then
+                For Each subTopic In thistopic.SubTopics
+                    If subTopic.IsSubTopic Then
                         subTot += 1
                         ' Each counted subtopic adds 100, so comptot / progtot is the mean percent
                         ' complete. Only subtopics with a due date add to comptot, but every one
@@ -178,16 +177,16 @@ Module mTaskActions
                         ' task at 80 give 150 / 300 = 0.5, formatted as a percentage by "p".
                         progtot += 100
                         ' Durations of one minute or less are not counted.
-                        If c2Topic.Task.GetDuration(MmDurationUnit.mmDurationUnitMinute) > 1 Then
-                            durtot += c2Topic.Task.GetDuration(MmDurationUnit.mmDurationUnitMinute)
+                        If subTopic.Task.GetDuration(MmDurationUnit.mmDurationUnitMinute) > 1 Then
+                            durtot += subTopic.Task.GetDuration(MmDurationUnit.mmDurationUnitMinute)
                         End If
-                        If c2Topic.Task.HasDueDate Then
-                            If c2Topic.Task.Complete > 0 Then
-                                comptot += c2Topic.Task.Complete
+                        If subTopic.Task.HasDueDate Then
+                            If subTopic.Task.Complete > 0 Then
+                                comptot += subTopic.Task.Complete
                             End If
                         End If
                     End If
-                Next c2Topic
+                Next subTopic
                 ' Values are written only when the topic's data container holds custom properties,
                 ' and only to properties that already exist under these exact names.
                 If thistopic.DataContainer.DataContainerType = MmDataContainerType.mmDataContainerTypeCustomProperties Then
@@ -241,7 +240,7 @@ Module mTaskActions
         Dim archived As Mindjet.MindManager.Interop.Topic
         Dim parked As Mindjet.MindManager.Interop.Topic
         Dim thistopic As Mindjet.MindManager.Interop.Topic
-        Dim parkdedtopics As New System.Collections.ArrayList
+        Dim movedTopics As New System.Collections.ArrayList
         ' The _parked topic is optional; without it parked tasks stay where they are. The other
         ' seven branch topics must all exist in the map before this runs, since every pass uses
         ' them directly.
@@ -289,7 +288,7 @@ Module mTaskActions
                         Dim myTempTopic As Mindjet.MindManager.Interop.Topic
                         myTempTopic = parked.AddSubTopic("New Topic")
                         myTempTopic.Xml = thistopic.Xml
-                        parkdedtopics.Add(thistopic)
+                        movedTopics.Add(thistopic)
 
                     End If
                 End If
@@ -306,14 +305,14 @@ Module mTaskActions
                         Dim myTempTopic As Mindjet.MindManager.Interop.Topic
                         myTempTopic = soon.AddSubTopic("New Topic")
                         myTempTopic.Xml = thistopic.Xml
-                        parkdedtopics.Add(thistopic)
+                        movedTopics.Add(thistopic)
                     End If
                 End If
             End If
         Next thistopic
         ' Originals are removed only after the pass, since the pass walks backlog's own SubTopics.
-        If parkdedtopics.Count > 0 Then
-            For Each mt As Mindjet.MindManager.Interop.Topic In parkdedtopics
+        If movedTopics.Count > 0 Then
+            For Each mt As Mindjet.MindManager.Interop.Topic In movedTopics
                 If mt.SubTopics.Count > 0 Then
                     For Each s As Mindjet.MindManager.Interop.Topic In mt.AllSubTopics
                         s.Delete()
@@ -322,7 +321,7 @@ Module mTaskActions
                 mt.Delete()
             Next mt
         End If
-        parkdedtopics.Clear()
+        movedTopics.Clear()
 
         For Each thistopic In soon.SubTopics
             If thistopic(myTasksURI).HasAttribute("a_Parked") Then
@@ -331,7 +330,7 @@ Module mTaskActions
                         Dim myTempTopic As Mindjet.MindManager.Interop.Topic
                         myTempTopic = parked.AddSubTopic("New Topic")
                         myTempTopic.Xml = thistopic.Xml
-                        parkdedtopics.Add(thistopic)
+                        movedTopics.Add(thistopic)
                     End If
                 End If
             Else
@@ -349,13 +348,13 @@ Module mTaskActions
                     Dim myTempTopic As Mindjet.MindManager.Interop.Topic
                     myTempTopic = today.AddSubTopic("New Topic")
                     myTempTopic.Xml = thistopic.Xml
-                    parkdedtopics.Add(thistopic)
+                    movedTopics.Add(thistopic)
 
                 ElseIf daystilldue <= 2 Then
                     Dim myTempTopic As Mindjet.MindManager.Interop.Topic
                     myTempTopic = tomorrow.AddSubTopic("New Topic")
                     myTempTopic.Xml = thistopic.Xml
-                    parkdedtopics.Add(thistopic)
+                    movedTopics.Add(thistopic)
 
                 Else
                     ' The threshold for leaving soon comes from user settings, while entering soon
@@ -364,14 +363,14 @@ Module mTaskActions
                         Dim myTempTopic As Mindjet.MindManager.Interop.Topic
                         myTempTopic = backlog.AddSubTopic("New Topic")
                         myTempTopic.Xml = thistopic.Xml
-                        parkdedtopics.Add(thistopic)
+                        movedTopics.Add(thistopic)
                     End If
                 End If
             End If
             End If
         Next thistopic
-        If parkdedtopics.Count > 0 Then
-            For Each mt As Mindjet.MindManager.Interop.Topic In parkdedtopics
+        If movedTopics.Count > 0 Then
+            For Each mt As Mindjet.MindManager.Interop.Topic In movedTopics
                 If mt.SubTopics.Count > 0 Then
                     For Each s As Mindjet.MindManager.Interop.Topic In mt.AllSubTopics
                         s.Delete()
@@ -380,7 +379,7 @@ Module mTaskActions
                 mt.Delete()
             Next mt
         End If
-        parkdedtopics.Clear()
+        movedTopics.Clear()
 
         For Each thistopic In today.SubTopics
             If thistopic(myTasksURI).HasAttribute("a_Parked") Then
@@ -389,7 +388,7 @@ Module mTaskActions
                         Dim myTempTopic As Mindjet.MindManager.Interop.Topic
                         myTempTopic = parked.AddSubTopic("New Topic")
                         myTempTopic.Xml = thistopic.Xml
-                        parkdedtopics.Add(thistopic)
+                        movedTopics.Add(thistopic)
                     End If
                 End If
             Else
@@ -405,30 +404,30 @@ Module mTaskActions
                     Dim myTempTopic As Mindjet.MindManager.Interop.Topic
                     myTempTopic = tomorrow.AddSubTopic("New Topic")
                     myTempTopic.Xml = thistopic.Xml
-                    parkdedtopics.Add(thistopic)
+                    movedTopics.Add(thistopic)
                 ElseIf daystilldue > 2 And daystilldue <= 7 Then
                     Dim myTempTopic As Mindjet.MindManager.Interop.Topic
                     myTempTopic = soon.AddSubTopic("New Topic")
                     myTempTopic.Xml = thistopic.Xml
-                    parkdedtopics.Add(thistopic)
+                    movedTopics.Add(thistopic)
 
                 ElseIf daystilldue > 7 Then
                     Dim myTempTopic As Mindjet.MindManager.Interop.Topic
                     myTempTopic = backlog.AddSubTopic("New Topic")
                     myTempTopic.Xml = thistopic.Xml
-                    parkdedtopics.Add(thistopic)
+                    movedTopics.Add(thistopic)
 
                 ElseIf daystilldue < 0 Then
                     Dim myTempTopic As Mindjet.MindManager.Interop.Topic
                     myTempTopic = overdue.AddSubTopic("New Topic")
                     myTempTopic.Xml = thistopic.Xml
-                    parkdedtopics.Add(thistopic)
+                    movedTopics.Add(thistopic)
                 End If
             End If
             End If
         Next thistopic
-        If parkdedtopics.Count > 0 Then
-            For Each mt As Mindjet.MindManager.Interop.Topic In parkdedtopics
+        If movedTopics.Count > 0 Then
+            For Each mt As Mindjet.MindManager.Interop.Topic In movedTopics
                 If mt.SubTopics.Count > 0 Then
                     For Each s As Mindjet.MindManager.Interop.Topic In mt.AllSubTopics
                         s.Delete()
@@ -437,7 +436,7 @@ Module mTaskActions
                 mt.Delete()
             Next mt
         End If
-        parkdedtopics.Clear()
+        movedTopics.Clear()
 
         For Each thistopic In overdue.SubTopics
             If thistopic(myTasksURI).HasAttribute("a_Parked") Then
@@ -446,7 +445,7 @@ Module mTaskActions
                         Dim myTempTopic As Mindjet.MindManager.Interop.Topic
                         myTempTopic = parked.AddSubTopic("New Topic")
                         myTempTopic.Xml = thistopic.Xml
-                        parkdedtopics.Add(thistopic)
+                        movedTopics.Add(thistopic)
                     End If
                 End If
             Else
@@ -463,29 +462,29 @@ Module mTaskActions
                     Dim myTempTopic As Mindjet.MindManager.Interop.Topic
                     myTempTopic = today.AddSubTopic("New Topic")
                     myTempTopic.Xml = thistopic.Xml
-                    parkdedtopics.Add(thistopic)
+                    movedTopics.Add(thistopic)
                 ElseIf daystilldue > 1 And daystilldue <= 2 Then
                     Dim myTempTopic As Mindjet.MindManager.Interop.Topic
                     myTempTopic = tomorrow.AddSubTopic("New Topic")
                     myTempTopic.Xml = thistopic.Xml
-                    parkdedtopics.Add(thistopic)
+                    movedTopics.Add(thistopic)
 
                 ElseIf daystilldue > 2 And daystilldue <= 7 Then
                     Dim myTempTopic As Mindjet.MindManager.Interop.Topic
                     myTempTopic = soon.AddSubTopic("New Topic")
                     myTempTopic.Xml = thistopic.Xml
-                    parkdedtopics.Add(thistopic)
+                    movedTopics.Add(thistopic)
                 ElseIf daystilldue > 7 Then
                     Dim myTempTopic As Mindjet.MindManager.Interop.Topic
                     myTempTopic = backlog.AddSubTopic("New Topic")
                     myTempTopic.Xml = thistopic.Xml
-                    parkdedtopics.Add(thistopic)
+                    movedTopics.Add(thistopic)
                 End If
             End If
             End If
         Next thistopic
-        If parkdedtopics.Count > 0 Then
-            For Each mt As Mindjet.MindManager.Interop.Topic In parkdedtopics
+        If movedTopics.Count > 0 Then
+            For Each mt As Mindjet.MindManager.Interop.Topic In movedTopics
                 If mt.SubTopics.Count > 0 Then
                     For Each s As Mindjet.MindManager.Interop.Topic In mt.AllSubTopics
                         s.Delete()
@@ -494,7 +493,7 @@ Module mTaskActions
                 mt.Delete()
             Next mt
         End If
-        parkdedtopics.Clear()
+        movedTopics.Clear()
 
         For Each thistopic In tomorrow.SubTopics
             If thistopic(myTasksURI).HasAttribute("a_Parked") Then
@@ -503,7 +502,7 @@ Module mTaskActions
                         Dim myTempTopic As Mindjet.MindManager.Interop.Topic
                         myTempTopic = parked.AddSubTopic("New Topic")
                         myTempTopic.Xml = thistopic.Xml
-                        parkdedtopics.Add(thistopic)
+                        movedTopics.Add(thistopic)
 
                     End If
                 End If
@@ -521,30 +520,30 @@ Module mTaskActions
                     Dim myTempTopic As Mindjet.MindManager.Interop.Topic
                     myTempTopic = today.AddSubTopic("New Topic")
                     myTempTopic.Xml = thistopic.Xml
-                    parkdedtopics.Add(thistopic)
+                    movedTopics.Add(thistopic)
                 ElseIf daystilldue > 2 And daystilldue <= 7 Then
                     Dim myTempTopic As Mindjet.MindManager.Interop.Topic
                     myTempTopic = soon.AddSubTopic("New Topic")
                     myTempTopic.Xml = thistopic.Xml
-                    parkdedtopics.Add(thistopic)
+                    movedTopics.Add(thistopic)
 
                 ElseIf daystilldue > 7 Then
                     Dim myTempTopic As Mindjet.MindManager.Interop.Topic
                     myTempTopic = backlog.AddSubTopic("New Topic")
                     myTempTopic.Xml = thistopic.Xml
-                    parkdedtopics.Add(thistopic)
+                    movedTopics.Add(thistopic)
 
                 ElseIf daystilldue < 0 Then
                     Dim myTempTopic As Mindjet.MindManager.Interop.Topic
                     myTempTopic = overdue.AddSubTopic("New Topic")
                     myTempTopic.Xml = thistopic.Xml
-                    parkdedtopics.Add(thistopic)
+                    movedTopics.Add(thistopic)
                 End If
             End If
             End If
         Next thistopic
-        If parkdedtopics.Count > 0 Then
-            For Each mt As Mindjet.MindManager.Interop.Topic In parkdedtopics
+        If movedTopics.Count > 0 Then
+            For Each mt As Mindjet.MindManager.Interop.Topic In movedTopics
                 If mt.SubTopics.Count > 0 Then
                     For Each s As Mindjet.MindManager.Interop.Topic In mt.AllSubTopics
                         s.Delete()
@@ -553,7 +552,7 @@ Module mTaskActions
                 mt.Delete()
             Next mt
         End If
-        parkdedtopics.Clear()
+        movedTopics.Clear()
 
         ' Done tasks are archived only when their due date lies more than 30 days after today.
         ' Tasks here that are not done are re-sorted by due date, and those due within 0 to 2 days
@@ -571,7 +570,7 @@ Module mTaskActions
                         Dim myTempTopic As Mindjet.MindManager.Interop.Topic
                         myTempTopic = archived.AddSubTopic("New Topic")
                         myTempTopic.Xml = thistopic.Xml
-                        parkdedtopics.Add(thistopic)
+                        movedTopics.Add(thistopic)
                     End If
                 Else
                     daystilldue = taskDueInDays.TotalDays
@@ -579,25 +578,25 @@ Module mTaskActions
                         Dim myTempTopic As Mindjet.MindManager.Interop.Topic
                         myTempTopic = soon.AddSubTopic("New Topic")
                         myTempTopic.Xml = thistopic.Xml
-                        parkdedtopics.Add(thistopic)
+                        movedTopics.Add(thistopic)
                     ElseIf daystilldue > 7 Then
                         Dim myTempTopic As Mindjet.MindManager.Interop.Topic
                         myTempTopic = backlog.AddSubTopic("New Topic")
                         myTempTopic.Xml = thistopic.Xml
-                        parkdedtopics.Add(thistopic)
+                        movedTopics.Add(thistopic)
 
                     ElseIf daystilldue < 0 Then
                         Dim myTempTopic As Mindjet.MindManager.Interop.Topic
                         myTempTopic = overdue.AddSubTopic("New Topic")
                         myTempTopic.Xml = thistopic.Xml
-                        parkdedtopics.Add(thistopic)
+                        movedTopics.Add(thistopic)
                     End If
                 End If
 
             End If
         Next thistopic
-        If parkdedtopics.Count > 0 Then
-            For Each mt As Mindjet.MindManager.Interop.Topic In parkdedtopics
+        If movedTopics.Count > 0 Then
+            For Each mt As Mindjet.MindManager.Interop.Topic In movedTopics
                 If mt.SubTopics.Count > 0 Then
                     For Each s As Mindjet.MindManager.Interop.Topic In mt.AllSubTopics
                         s.Delete()
@@ -606,7 +605,7 @@ Module mTaskActions
                 mt.Delete()
             Next mt
         End If
-        parkdedtopics.Clear()
+        movedTopics.Clear()
 
         If parkedCheck Then
             ' Tasks still flagged "1" stay parked, as do topics with no a_Parked attribute.
@@ -627,34 +626,34 @@ Module mTaskActions
                                 Dim myTempTopic As Mindjet.MindManager.Interop.Topic
                                 myTempTopic = today.AddSubTopic("New Topic")
                                 myTempTopic.Xml = thistopic.Xml
-                                parkdedtopics.Add(thistopic)
+                                movedTopics.Add(thistopic)
                             ElseIf daystilldue > 1 And daystilldue <= 2 Then
                                 Dim myTempTopic As Mindjet.MindManager.Interop.Topic
                                 myTempTopic = tomorrow.AddSubTopic("New Topic")
                                 myTempTopic.Xml = thistopic.Xml
-                                parkdedtopics.Add(thistopic)
+                                movedTopics.Add(thistopic)
                             ElseIf daystilldue > 2 And daystilldue <= 7 Then
                                 Dim myTempTopic As Mindjet.MindManager.Interop.Topic
                                 myTempTopic = soon.AddSubTopic("New Topic")
                                 myTempTopic.Xml = thistopic.Xml
-                                parkdedtopics.Add(thistopic)
+                                movedTopics.Add(thistopic)
                             ElseIf daystilldue > 7 Then
                                 Dim myTempTopic As Mindjet.MindManager.Interop.Topic
                                 myTempTopic = backlog.AddSubTopic("New Topic")
                                 myTempTopic.Xml = thistopic.Xml
-                                parkdedtopics.Add(thistopic)
+                                movedTopics.Add(thistopic)
                             ElseIf daystilldue < 0 Then
                                 Dim myTempTopic As Mindjet.MindManager.Interop.Topic
                                 myTempTopic = overdue.AddSubTopic("New Topic")
                                 myTempTopic.Xml = thistopic.Xml
-                                parkdedtopics.Add(thistopic)
+                                movedTopics.Add(thistopic)
                             End If
                         End If
                     End If
                 End If
             Next thistopic
-            If parkdedtopics.Count > 0 Then
-                For Each mt As Mindjet.MindManager.Interop.Topic In parkdedtopics
+            If movedTopics.Count > 0 Then
+                For Each mt As Mindjet.MindManager.Interop.Topic In movedTopics
                     If mt.SubTopics.Count > 0 Then
                         For Each s As Mindjet.MindManager.Interop.Topic In mt.AllSubTopics
                             s.Delete()
@@ -663,7 +662,7 @@ Module mTaskActions
                     mt.Delete()
                 Next mt
             End If
-            parkdedtopics.Clear()
+            movedTopics.Clear()
         End If
     End Sub
 End Module
