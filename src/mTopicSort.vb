@@ -56,23 +56,22 @@ Public Module mTopicSort
     ''' the originals are the XML source.
     ''' </summary>
     Public Sub sortPriority(ByVal sortTopic As Mindjet.MindManager.Interop.Topic)
-        Dim MMDoc As Mindjet.MindManager.Interop.Document = Connect.o_MM.ActiveDocument
-        Dim newTopic As Mindjet.MindManager.Interop.Topic
+        Dim subTopic As Mindjet.MindManager.Interop.Topic
         Dim topicList As New ArrayList
 
-        For Each newTopic In sortTopic.SubTopics(False)
-            topicList.Add(newTopic)
+        For Each subTopic In sortTopic.SubTopics(False)
+            topicList.Add(subTopic)
         Next
 
         ' The order is defined entirely by the TopicTaskComparer priority mode.
         topicList.Sort(New mCompareTasks.TopicTaskComparer(mCompareTasks.TopicTaskCompareType.Priority))
-        Dim sortedTopics As Mindjet.MindManager.Interop.Topic
-        For Each sortedTopics In topicList
-            sortTopic.AddSubTopic("temp").Xml = sortedTopics.Xml
+        Dim sortedTopic As Mindjet.MindManager.Interop.Topic
+        For Each sortedTopic In topicList
+            sortTopic.AddSubTopic("temp").Xml = sortedTopic.Xml
         Next
 
-        For Each sortedTopics In topicList
-            sortedTopics.Delete()
+        For Each sortedTopic In topicList
+            sortedTopic.Delete()
         Next
 
     End Sub
@@ -81,22 +80,21 @@ Public Module mTopicSort
     ''' Same recreate-then-delete reordering as sortPriority, using the comparer's due date mode.
     ''' </summary>
     Public Sub sortDueDate(ByVal sortTopic As Mindjet.MindManager.Interop.Topic)
-        Dim MMDoc As Mindjet.MindManager.Interop.Document = Connect.o_MM.ActiveDocument
-        Dim newTopic As Mindjet.MindManager.Interop.Topic
+        Dim subTopic As Mindjet.MindManager.Interop.Topic
         Dim topicList As New ArrayList
 
-        For Each newTopic In sortTopic.SubTopics(False)
-            topicList.Add(newTopic)
+        For Each subTopic In sortTopic.SubTopics(False)
+            topicList.Add(subTopic)
         Next
 
         topicList.Sort(New mCompareTasks.TopicTaskComparer(mCompareTasks.TopicTaskCompareType.DueDate))
-        Dim sortedTopics As Mindjet.MindManager.Interop.Topic
-        For Each sortedTopics In topicList
-            sortTopic.AddSubTopic("temp").Xml = sortedTopics.Xml
+        Dim sortedTopic As Mindjet.MindManager.Interop.Topic
+        For Each sortedTopic In topicList
+            sortTopic.AddSubTopic("temp").Xml = sortedTopic.Xml
         Next
 
-        For Each sortedTopics In topicList
-            sortedTopics.Delete()
+        For Each sortedTopic In topicList
+            sortedTopic.Delete()
         Next
 
     End Sub

@@ -7,7 +7,6 @@ Module MCreateLesson
     ''' the dashboard file is missing it shows a message and changes nothing.
     ''' </summary>
     Public Sub NewLesson(ByVal lessonCategory As String, ByVal lessonName As String, ByVal lessonKeywords As String, ByRef lessonTopic As Mindjet.MindManager.Interop.Topic)
-        Dim b_lessonCategoryExisits As Boolean = True
         Dim i_lessonCategoryExisits As Boolean = False
         Dim o_lessonCategoryTopicRef As Mindjet.MindManager.Interop.Topic
         Dim lessonNameTopic As Mindjet.MindManager.Interop.Topic
@@ -42,7 +41,7 @@ Module MCreateLesson
 
         ' The empty branch reuses an existing category. Otherwise a new main topic is created and
         ' given the category style.
-        If i_lessonCategoryExisits = b_lessonCategoryExisits Then
+        If i_lessonCategoryExisits = True Then
         Else
             o_lessonCategoryTopicRef = i_Doc.CentralTopic.AddBalancedSubTopic(lessonCategory)
             With o_lessonCategoryTopicRef
