@@ -1894,9 +1894,9 @@ Public Class Connect : Implements Extensibility.IDTExtensibility2
                         o_primeTopic.Task.DueDate = Date.Today.AddDays(9)
                     End If
 
-                    ' Only a priority whose value is 0 is replaced, by priority 3; any other
-                    ' priority is kept.
-                    If o_primeTopic.Task.Priority = 0 Then
+                    ' Only a task with no priority is given priority 3; any other priority is
+                    ' kept.
+                    If o_primeTopic.Task.Priority = MmTaskPriority.mmTaskPriorityNone Then
                         o_primeTopic.Task.Priority = MmTaskPriority.mmTaskPriority3
                     End If
 
