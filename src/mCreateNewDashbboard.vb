@@ -45,13 +45,13 @@ Module mCreateNewDashbboard
                         End If
 
                         If System.IO.File.Exists(task4mapsVariables.pathMyTask4Maps & dName & ".mmap") = True Then
-                            Dim o As Mindjet.MindManager.Interop.Document = Connect.o_MM.Documents.Open(task4mapsVariables.pathMyTask4Maps & dName & ".mmap", "", True)
+                            Dim o_Map As Mindjet.MindManager.Interop.Document = Connect.o_MM.Documents.Open(task4mapsVariables.pathMyTask4Maps & dName & ".mmap", "", True)
                             ' Example: the name "Q1" gives "Task4Maps : Q1", with "Dashboard" on the
                             ' next line.
-                            o.CentralTopic.Text = "Task4Maps : " & dName & vbNewLine & "Dashboard"
-                            o.Save()
-                            o.Activate()
-                            o.Zoom(Mindjet.MindManager.Interop.MmZoomOption.mmZoomOptionFitToMap)
+                            o_Map.CentralTopic.Text = "Task4Maps : " & dName & vbNewLine & "Dashboard"
+                            o_Map.Save()
+                            o_Map.Activate()
+                            o_Map.Zoom(Mindjet.MindManager.Interop.MmZoomOption.mmZoomOptionFitToMap)
                         Else
                             MsgBox("The template file could not be found. Please try again and check your Task4Maps installation.")
                         End If

@@ -77,9 +77,9 @@ Module MFirstInstallOrUpdate
     ''' </summary>
     Friend Function Version() As String
         Dim ver As FileVersionInfo = FileVersionInfo.GetVersionInfo(Assembly.GetExecutingAssembly.Location)
-        Dim mv As String = ver.FileMajorPart
-        Dim mivn As String = ver.FileMinorPart
-        Return mv & "." & mivn
+        Dim majorVersion As String = ver.FileMajorPart
+        Dim minorVersion As String = ver.FileMinorPart
+        Return majorVersion & "." & minorVersion
     End Function
 
     Friend Function CheckUpdates() As Boolean
