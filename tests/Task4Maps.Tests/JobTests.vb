@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports MM = Mindjet.MindManager.Interop
 
 ''' <summary>
-''' One short test a job, each run from the start as a user would: the add-in loaded on the host
+''' The add-in's commands, each run from the start as a user would: the add-in loaded on the host
 ''' stand-in, a command clicked, the map read back.
 ''' </summary>
 Public Class JobTests

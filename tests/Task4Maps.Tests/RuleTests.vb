@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports MM = Mindjet.MindManager.Interop
 
 ''' <summary>
-''' The rules, branches and error paths that the jobs rest on, related cases grouped.
+''' The rules, branches and error paths that the commands rest on.
 ''' </summary>
 Public Class RuleTests
     <Fact>
